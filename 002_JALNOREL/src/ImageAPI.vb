@@ -1,0 +1,31 @@
+Imports System.Drawing.Imaging
+Imports System.IO
+Public Class ImageAPI
+
+	Public Shared Sub saveFile(ByVal source As String, ByVal dest As String)
+		' The last three characters act as the extension; equal extensions copy bytes without
+		' decoding.
+		If source.Substring(source.Length - 3).ToLower = dest.Substring(dest.Length - 3).ToLower Then
+			File.Copy(source, dest, True)
+			Exit Sub
+		End If
+		Dim type As String = dest.Substring(dest.Length - 3).ToLower
+		Dim img As Drawing.Image = Drawing.Image.FromFile(source)
+		If File.Exists(dest) Then
+			File.Delete(dest)
+		End If
+		' Any other extension writes nothing, after dest has already been deleted.
+		Select Case type
+			Case "gif"
+				img.Save(dest, ImageFormat.Gif)
+			Case "png"
+				' PNG targets are byte copies, so the file keeps the source's encoding.
+				File.Copy(source, dest, True)
+			Case "jpg"
+				img.Save(dest, ImageFormat.Jpeg)
+			Case "bmp"
+				img.Save(dest, ImageFormat.Bmp)
+		End Select
+		img.Dispose()
+	End Sub
+End Class

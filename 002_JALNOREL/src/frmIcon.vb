@@ -1,0 +1,28 @@
+Partial Public Class frmIcon
+
+    Private Sub frmThemes_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        showForm()
+    End Sub
+    Private Sub showForm()
+        picTheme1.ImageLocation = frmMain.K_ROOT_SOTRE_PATH & "JALNOREL_icon.png"
+    End Sub
+    Private Sub saveTheme(ByVal themeNo As Integer)
+        OpenFileDialog1.ShowDialog()
+        Dim path As String = OpenFileDialog1.FileName
+        ' An empty name means no file was chosen, so the current icon stays.
+        If path = "" Then
+            Return
+        End If
+        Try
+            Call ImageAPI.saveFile(path, frmMain.K_ROOT_SOTRE_PATH & "JALNOREL_icon.png")
+        Catch ex As Exception
+        End Try
+
+        ' Reloads the picture from the stored file, even when copying failed.
+        showForm()
+
+    End Sub
+    Private Sub picThemeEdit1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles picThemeEdit1.Click
+        saveTheme(1)
+    End Sub
+End Class
