@@ -580,7 +580,7 @@ Partial Public Class frmMain
             End If
             lstFontSize.SelectedItem = 13
             ' Preview size is in pixels here, while the selected-fonts preview uses points.
-            lblPreview.Font = New Font(lstAllFonts.SelectedItem.ToString, Convert.ToSingle(lstFontSize.SelectedItem), Drawing.FontStyle.Bold, GraphicsUnit.Pixel)
+            lblPreview.Font = New Font(lstAllFonts.SelectedItem.ToString, System.Convert.ToSingle(lstFontSize.SelectedItem), Drawing.FontStyle.Bold, GraphicsUnit.Pixel)
         Catch ex As System.Exception
         End Try
 

@@ -537,7 +537,7 @@ Partial Public Class frmMain
     ''' takes the place of a body.
     ''' </summary>
     Private Sub save_html_file(ByVal fileName As String, ByVal content As String, Optional ByVal hasBody As Boolean = True)
-        Dim tw As New StreamWriter(K_ROOT_SOTRE_PATH & fileName, False, Text.Encoding.UTF8)
+        Dim tw As New StreamWriter(K_ROOT_SOTRE_PATH & fileName, False, System.Text.Encoding.UTF8)
 
         If (hasBody) Then
             tw.Write("<html><head><title>JALNOREL Print Preview</title></head>" & "<body>" & content & "</body></html>")
@@ -552,7 +552,7 @@ Partial Public Class frmMain
     Private Function convert_name_to_file_name(ByVal name As String) As String
         ' Base64 of the UTF-8 bytes gives an ASCII name for any node text, e.g. "ab" gives "YWI="
         ' and then "YWI". "=" and "/" are dropped because "/" is a path separator.
-        Return Convert.ToBase64String(Text.Encoding.UTF8.GetBytes(name)).Replace("=", "").Replace("/", "").Replace("/", "")
+        Return Convert.ToBase64String(System.Text.Encoding.UTF8.GetBytes(name)).Replace("=", "").Replace("/", "").Replace("/", "")
     End Function
 
     ''' <summary>
