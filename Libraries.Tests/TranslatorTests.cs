@@ -4,9 +4,12 @@ using Translator;
 [TestFixture]
 public class TranslatorTests
 {
-    [Test]
-    public void BoldTag()
+    // Each tag kind; the earliest tag is taken first whatever its kind; images under the store folder.
+    [TestCase("a[B:b]c", "a<b>b</b>c")]
+    [TestCase("[TITLE:t] [U:u][I:i]", "<h3>t</h3> <u>u</u><i>i</i>")]
+    [TestCase("x[IMG:p.png]y", "x<img src='s/p.png'>y")]
+    public void Translate(string markup, string html)
     {
-        Assert.That(new clsTranslator("s").translate("a[B:b]c"), Is.EqualTo("a<b>b</b>c"));
+        Assert.That(new clsTranslator("s").translate(markup), Is.EqualTo(html));
     }
 }
