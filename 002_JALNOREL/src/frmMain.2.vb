@@ -508,6 +508,7 @@ Partial Public Class frmMain
         For Each str As String In Directory.GetFiles(K_ROOT_SOTRE_PATH, "*.tdb")
             Dim contentFile As New FileInfo(str)
             Dim strIndex As String = contentFile.Name.Substring(0, contentFile.Name.LastIndexOf(file_exe))
+            If Not hashFileName.ContainsKey("Index_" & strIndex) Then Continue For ' not renamed, or already restored
             Dim strNewFileName As String = K_ROOT_SOTRE_PATH & hashFileName("Index_" & strIndex) & file_exe
             ' File.Move fails when the target exists, so any file already at the old name is
             ' removed first.
