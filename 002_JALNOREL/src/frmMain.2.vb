@@ -129,19 +129,20 @@ Partial Public Class frmMain
 
     End Sub
 
-    Private Sub picItemDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub picItemDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles picItemDelete.Click
         If MessageBox.Show("مطمین هستید که میخواهید همه محتوای این آیتم را پاک کنید؟", "Clear Content", MessageBoxButtons.OKCancel, MessageBoxIcon.Question) = Windows.Forms.DialogResult.OK Then
             If Not TreeView1.SelectedNode Is Nothing And getSelectedIndex(NodePart.NodeName).IndexOf(" - ") > -1 Then
+                Dim strFile As String = K_ROOT_SOTRE_PATH & TreeView1.SelectedNode.FullPath & file_exe
                 TreeView1.SelectedNode.Remove()
-                If System.IO.File.Exists(K_ROOT_SOTRE_PATH & TreeView1.SelectedNode.FullPath & file_exe) Then
-                    System.IO.File.Delete(K_ROOT_SOTRE_PATH & TreeView1.SelectedNode.FullPath & file_exe)
+                If System.IO.File.Exists(strFile) Then
+                    System.IO.File.Delete(strFile)
                 End If
             End If
             SaveTree()
         End If
     End Sub
 
-    Private Sub picItemAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub picItemAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles picItemAdd.Click, btnAddTreeItem.Click
         ' The free version allows only the first two page types.
         If bolIsFreeVersion Then
             If ddlPageType.SelectedIndex > 1 Then
@@ -431,11 +432,11 @@ Partial Public Class frmMain
     ''' While the item box has focus, Enter presses the add button. The next handler clears this so
     ''' Enter elsewhere does nothing.
     ''' </summary>
-    Private Sub txtItem_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub txtItem_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtItem.GotFocus
         AcceptButton = btnAddTreeItem
     End Sub
 
-    Private Sub txtItem_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub txtItem_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtItem.LostFocus
         AcceptButton = Nothing
     End Sub
 

@@ -192,7 +192,7 @@ Partial Public Class frmMain
         End Try
     End Sub
 
-    Private Sub picBrowse_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub picBrowse_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles picBrowse.Click
         Me.FolderBrowserDialog1.ShowDialog()
         Dim stFolder As String = Me.FolderBrowserDialog1.SelectedPath
         If stFolder IsNot Nothing Then
@@ -259,19 +259,19 @@ Partial Public Class frmMain
         Me.SaveSelectedNode()
     End Sub
 
-    Private Sub TreeView1_AfterSelect(ByVal sender As System.Object, ByVal e As System.Windows.Forms.TreeViewEventArgs)
+    Private Sub TreeView1_AfterSelect(ByVal sender As System.Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles TreeView1.AfterSelect
         Me.switchView(False)
         Me.getSelectedNode()
     End Sub
 
-    Private Sub txtPreview_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtPreview_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtPreview.KeyPress
         If e.KeyChar = ChrW(1) Then
             CType(sender, TextBox).SelectAll()
             e.Handled = True
         End If
     End Sub
 
-    Private Sub txtPreview_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub txtPreview_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtPreview.TextChanged
         Try
             Me.SaveSelectedNode()
             Me.switchView(True)
@@ -296,11 +296,11 @@ Partial Public Class frmMain
         End If
     End Sub
 
-    Private Sub picEdit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub picEdit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles picEdit.Click
         Me.switchView(False)
     End Sub
 
-    Private Sub picPreview_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub picPreview_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles picPreview.Click
         Me.switchView(True)
     End Sub
 
@@ -345,8 +345,8 @@ Partial Public Class frmMain
         Dim strDirectionTd As String = ""
         Dim strAlignTd As String = ""
         If strDirection = "ltr" Then
-            strDirectionTd = "rtl"
-            strAlignTd = "right"
+            strDirectionTd = "ltr"
+            strAlignTd = "left"
         ElseIf strDirection = "rtl" Then
             strDirectionTd = "rtl"
             strAlignTd = "right"
@@ -365,12 +365,12 @@ Partial Public Class frmMain
 
     End Sub
 
-    Private Sub picLtr_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub picLtr_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles picLtr.Click
         strDirection = "ltr"
         txtPreview.TextAlign = HorizontalAlignment.Left
         Me.SaveSelectedNode()
     End Sub
-    Private Sub picRtl_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub picRtl_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles picRtl.Click
         strDirection = "rtl"
         txtPreview.TextAlign = HorizontalAlignment.Right
         Me.SaveSelectedNode()

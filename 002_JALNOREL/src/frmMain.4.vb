@@ -45,29 +45,29 @@ Partial Public Class frmMain
         picAddFont.Visible = (lstSelectedFonts.Items.Count < 3)
     End Sub
 
-    Private Sub picAddFont_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub picAddFont_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles picAddFont.Click
         AddFont()
     End Sub
 
-    Private Sub picRemoveFont_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub picRemoveFont_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles picRemoveFont.Click
         RemoveFont()
     End Sub
 
-    Private Sub lstAllFonts_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub lstAllFonts_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles lstAllFonts.DoubleClick
         AddFont()
     End Sub
 
-    Private Sub lstSelectedFonts_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub lstSelectedFonts_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lstSelectedFonts.DoubleClick
         RemoveFont()
     End Sub
 #End Region
 
 #Region "Editor Menu"
-    Private Sub picInsertDate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub picInsertDate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles picInsertDate.Click
         txtPreview.Text = txtPreview.Text.Insert(txtPreview.SelectionStart, Now.ToLongDateString())
     End Sub
 
-    Private Sub picInsertTime_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub picInsertTime_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles picInsertTime.Click
         txtPreview.Text = txtPreview.Text.Insert(txtPreview.SelectionStart, Now.ToLongTimeString())
     End Sub
 
@@ -75,7 +75,7 @@ Partial Public Class frmMain
     ''' The checker works on a snapshot of the text and reports back through the public fields
     ''' iStartSelect, iLengthSelect, arrSuggestions and bolSuggestionEnd.
     ''' </summary>
-    Private Sub picSpellChecker_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub picSpellChecker_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles picSpellChecker.Click
         Dim objSpellChecker As spellChecker = New spellChecker(txtPreview.Text, Me)
         threadSpellChecker = New Thread(AddressOf objSpellChecker.check)
 
@@ -161,12 +161,12 @@ Partial Public Class frmMain
         End If
     End Sub
 
-    Private Sub picIgnoreSuggestion_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub picIgnoreSuggestion_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles picIgnoreSuggestion.Click
         threadSpellChecker.Resume()
         panelSuggestion.Visible = False
     End Sub
 
-    Private Sub picConfirmSuggestion_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub picConfirmSuggestion_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles picConfirmSuggestion.Click
         If lstSuggestion.SelectedItem Is Nothing Then
             MsgBox("Please select an item")
             Exit Sub
@@ -187,14 +187,14 @@ Partial Public Class frmMain
     ''' Setting bolSuggestionEnd makes the next tick unlock the editor, and clearing
     ''' threadSpellChecker keeps the done icon hidden.
     ''' </summary>
-    Private Sub picCancelSuggestion_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub picCancelSuggestion_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles picCancelSuggestion.Click
         threadSpellChecker.Suspend()
         threadSpellChecker = Nothing
         bolSuggestionEnd = True
         panelSuggestion.Visible = False
     End Sub
 
-    Private Sub picCut_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub picCut_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles picCut.Click
         Dim strContent As String = txtPreview.Text
         strContent = strContent.Substring(txtPreview.SelectionStart, txtPreview.SelectionLength)
         Clipboard.SetText(strContent)
@@ -202,18 +202,18 @@ Partial Public Class frmMain
         txtPreview.Text = txtPreview.Text.Remove(txtPreview.SelectionStart, txtPreview.SelectionLength)
     End Sub
 
-    Private Sub picCopy_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub picCopy_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles picCopy.Click
         Dim strContent As String = txtPreview.Text
         strContent = strContent.Substring(txtPreview.SelectionStart, txtPreview.SelectionLength)
         Clipboard.SetText(strContent)
         txtPreview.SelectionStart = txtPreview.SelectionStart
     End Sub
 
-    Private Sub picPaste_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub picPaste_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles picPaste.Click
         txtPreview.Text = txtPreview.Text.Insert(txtPreview.SelectionStart, Clipboard.GetText())
     End Sub
 
-    Private Sub picPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub picPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles picPrint.Click
         Dim strPath As String = Application.StartupPath & "/temp.print.htm"
         Dim objStreamWriter As New StreamWriter(strPath, False, UTF8)
         objStreamWriter.Write("<html><head><title>JALNOREL Print Preview</title></head><body>" & txtPreview.Text & "<BR><BR><BR><a href='javascript:void(0);return false;' onclick='javascript:window.print();' style='color:#565656;font-family:tahoma;font-size:10px;'>print</font></a></body></html>")
@@ -269,7 +269,7 @@ Partial Public Class frmMain
     ''' Word, PowerPoint, Excel and PDF imports all go through the same reader and replace the item
     ''' text with what it returns.
     ''' </summary>
-    Private Sub AddWord_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub AddWord_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles picAddWord.Click
         OpenFileDialog1.Filter = "Word Document(doc)|*.doc"
         OpenFileDialog1.ShowDialog()
         If OpenFileDialog1.FileName = "" Then Exit Sub
@@ -279,7 +279,7 @@ Partial Public Class frmMain
         txtPreview.Text = strResult
     End Sub
 
-    Private Sub picAddPowerpoint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub picAddPowerpoint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles picAddPowerpoint.Click
         OpenFileDialog1.Filter = "Microsoft PowerPoint(.ppt)|*.ppt"
         OpenFileDialog1.ShowDialog()
         If OpenFileDialog1.FileName = "" Then Exit Sub
@@ -289,7 +289,7 @@ Partial Public Class frmMain
         txtPreview.Text = strResult
     End Sub
 
-    Private Sub picAddExcel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub picAddExcel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles picAddExcel.Click
         OpenFileDialog1.Filter = "Microsoft Excel(.xls)|*.xls"
         OpenFileDialog1.ShowDialog()
         If OpenFileDialog1.FileName = "" Then Exit Sub
@@ -309,7 +309,7 @@ Partial Public Class frmMain
     End Function
 
 
-    Private Sub picAddHtml_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub picAddHtml_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles picAddHtml.Click
         OpenFileDialog1.Filter = "Web Page|*.html;*.htm"
         OpenFileDialog1.ShowDialog()
         If OpenFileDialog1.FileName = "" Then Exit Sub
@@ -378,7 +378,7 @@ Partial Public Class frmMain
         txtPreview.Text = allLines
     End Sub
 
-    Private Sub picAddPDF_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub picAddPDF_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles picAddPDF.Click
         OpenFileDialog1.Filter = "Adobe PDF|*.pdf"
         OpenFileDialog1.ShowDialog()
         If OpenFileDialog1.FileName = "" Then Exit Sub
@@ -389,7 +389,7 @@ Partial Public Class frmMain
 
     End Sub
 
-    Private Sub picAddPic_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub picAddPic_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles picAddPic.Click
         OpenFileDialog1.Filter = "All Images(jpg,gif,png,bmp)|*.jpg;*.gif;*.png;*.bmp"
         OpenFileDialog1.ShowDialog()
         If OpenFileDialog1.FileName = "" Then Exit Sub
@@ -529,7 +529,7 @@ Partial Public Class frmMain
         LabelChanger(Me)
         iLangCounter = 0
     End Sub
-    Private Sub TreeView1_AfterLabelEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.NodeLabelEditEventArgs)
+    Private Sub TreeView1_AfterLabelEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.NodeLabelEditEventArgs) Handles TreeView1.AfterLabelEdit
         Try
             Dim strNodeInfoFilePath As String = K_ROOT_SOTRE_PATH & getSelectedIndex(NodePart.FileName) & file_exe
             If File.Exists(strNodeInfoFilePath) Then
@@ -546,7 +546,7 @@ Partial Public Class frmMain
         SaveTree()
     End Sub
 
-    Private Sub TreeView1_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs)
+    Private Sub TreeView1_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles TreeView1.DragDrop
         ' Only a flag is set here; the timer saves the tree on its next tick, after the drop
         ' handler has returned.
         bolDragDropOccured = True
@@ -563,7 +563,7 @@ Partial Public Class frmMain
         tabMain.SelectedTab = tabSetting
     End Sub
 
-    Private Sub lstAllFonts_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub lstAllFonts_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lstAllFonts.SelectedIndexChanged
         Try
             lstFontSize.Items.Clear()
             Dim ifont As Integer
@@ -586,7 +586,7 @@ Partial Public Class frmMain
 
     End Sub
 
-    Private Sub lstSelectedFonts_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub lstSelectedFonts_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lstSelectedFonts.SelectedIndexChanged
         Try
 
             lblPreview.Font = New Font(lstSelectedFonts.SelectedItem.ToString, 10, Drawing.FontStyle.Bold, GraphicsUnit.Point)
@@ -613,7 +613,7 @@ Partial Public Class frmMain
         Dim objFilePath As String
         Dim objFile As FileInfo
         lstGallery.Items.Clear()
-        Dim strGalleryText As String = ChrW(65006) & OpenFileDialog1.FileNames.Length & ChrW(65006)
+        Dim strGalleryText As String = ChrW(65006) & OpenFileDialog_Gallery.FileNames.Length & ChrW(65006)
         Dim j As Integer
         For j = 0 To OpenFileDialog_Gallery.FileNames.Length - 1
             objFilePath = OpenFileDialog_Gallery.FileNames(j)
@@ -654,7 +654,7 @@ Partial Public Class frmMain
             strGalleryText &= getSelectedIndex(NodePart.FileName) & "_" & lstGallery.Items.Count + 1 & "*" & objFile.Name & "|"
             lstGallery.Items.Add(objFile.Name)
         Next
-        strContent = ChrW(65006) & OpenFileDialog1.FileNames.Length & ChrW(65006) & strContent & strGalleryText
+        strContent = ChrW(65006) & lstGallery.Items.Count & ChrW(65006) & strContent & strGalleryText
         txtPreview.Text = strContent
 
 

@@ -303,7 +303,7 @@ Partial Public Class frmMain
         objConfig.setValue("backcolor", Color)
     End Sub
 
-    Private Sub tabMain_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub tabMain_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles tabMain.GotFocus
         loadKeys()
         txtPreview.Refresh()
     End Sub
@@ -371,7 +371,7 @@ Partial Public Class frmMain
     ''' The context menu is disabled when no node name is selected. The same-level nodes are cached
     ''' here for rmnuMoveToParent_Click.
     ''' </summary>
-    Private Sub TreeView1_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub TreeView1_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TreeView1.MouseUp
         'get for show right click
         If e.Button = MouseButtons.Right Then rmnuTree.Show(TreeView1, e.Location)
         If getSelectedIndex(NodePart.NodeName) = "" Then
@@ -619,8 +619,8 @@ Partial Public Class frmMain
 
         ' Any other strDirection value leaves dir and align empty.
         If strDirection = "ltr" Then
-            strDir = "rtl"
-            strAlign = "right"
+            strDir = "ltr"
+            strAlign = "left"
         ElseIf strDirection = "rtl" Then
             strDir = "rtl"
             strAlign = "right"
