@@ -1,7 +1,7 @@
 Imports Microsoft.VisualBasic
 Imports System
 Imports System.Windows.Forms
-Public Class frmAbout
+Partial Public Class frmAbout
 
     ''' <summary>
     ''' Each time this form loads, it opens the home page. UseShellExecute lets the shell hand the

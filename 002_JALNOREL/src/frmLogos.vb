@@ -1,4 +1,4 @@
-Public Class frmLogos
+Partial Public Class frmLogos
 
     Private Sub frmThemes_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Call showForm()

@@ -72,7 +72,7 @@ Public Class clsLanguages
         Else
             ' Stores a default in the session but still returns an empty string, so the
             ' constructor applies its own default.
-            Sessions.Sessions.Language = "farsi"
+            Sessions.Sessions.Language = "Farsi"
         End If
         Return strLang
     End Function
