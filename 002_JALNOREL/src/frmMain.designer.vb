@@ -306,6 +306,7 @@ Partial Class frmMain
         Me.tabPreview.Controls.Add(Me.SplitContainer1)
         Me.tabPreview.Name = "tabPreview"
         Me.tabPreview.Text = "Content"
+        Me.tabLogos.AutoScroll = True
         Me.tabLogos.Name = "tabLogos"
         Me.tabLogos.Text = "Logos"
         Me.tabTheme.Controls.Add(Me.GroupBox9)
@@ -334,7 +335,9 @@ Partial Class frmMain
         Me.SplitContainer1.Location = New Point(0, 0)
         Me.SplitContainer1.Name = "SplitContainer1"
         Me.SplitContainer1.Panel1.Controls.Add(Me.GroupBox2)
+        Me.SplitContainer1.Panel1.Name = "Panel1"
         Me.SplitContainer1.Panel2.Controls.Add(Me.GroupBox1)
+        Me.SplitContainer1.Panel2.Name = "Panel2"
         Me.SplitContainer1.Size = New Size(984, 588)
         Me.SplitContainer1.SplitterDistance = 250
         Me.GroupBox2.Controls.Add(Me.lblIndex)
