@@ -105,7 +105,7 @@ Partial Public Class frmMain
                 ''Make Jar File
                 Dim objProcess As New System.Diagnostics.Process()
                 Dim objStartInfo As New System.Diagnostics.ProcessStartInfo("jm.exe", "-cvfm """ & Me.txtApplicationName.Text.Replace("""", "") & ".jar"" MANIFEST.MF *")
-                objStartInfo.WorkingDirectory = System.Windows.Forms.Application.StartupPath & "\Output\"
+                objStartInfo.WorkingDirectory = Path.Combine(System.Windows.Forms.Application.StartupPath, "Output")
                 objStartInfo.UseShellExecute = False
                 objStartInfo.RedirectStandardInput = True
                 objStartInfo.RedirectStandardOutput = True
