@@ -9,5 +9,6 @@ Public Class frmThemes
         Me.TopLevel = False
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None
         Me.Visible = True
+        Me.CreateHandle()
     End Sub
 End Class
