@@ -9,6 +9,9 @@ Public Class frmThemes
         Me.TopLevel = False
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None
         Me.Visible = True
+        ' Under Mono a visible Form joins Application.OpenForms before it has a window. Without one
+        ' (Theme tab never opened) the application model waits on it once frmMain closes, and the
+        ' program never ends; with its window made now, it closes along with frmMain.
         Me.CreateHandle()
     End Sub
 End Class
