@@ -111,12 +111,16 @@ Public Class ImportAndBuildTests
     Public Sub BuildRefusesAnEmptyJarFolderOrApplicationName()
         Using frm As New frmMain
             frm.Show()
+            frm.TreeView1.SelectedNode = frm.TreeView1.Nodes(0).Nodes(0)
+            frm.txtPreview.Text = "kept"
+            Dim pages As Dictionary(Of String, String) = PageFiles()
             Answering(Sub() ClickOn(frm.btnBuild), DialogResult.OK)
             Assert.That(frm.lstResult.Items, Has.Member("Invalid file name..."))
             frm.txtJarFolder.Text = strDir
             Answering(Sub() ClickOn(frm.btnBuild), DialogResult.OK)
             Assert.That(frm.lstResult.Items, Has.Member("Application Name is empty..."))
             Assert.That(Directory.GetFiles(strDir), [Is].Empty)
+            Assert.That(PageFiles(), [Is].EqualTo(pages))
         End Using
     End Sub
 End Class

@@ -71,6 +71,7 @@ Public Class MainWindowTests
         frm.TreeView1.SelectedNode = root.Nodes(1)
         ClickOn(frm.picMoveUpMenu)
         Assert.That(root.Nodes(0).Text, [Is].EqualTo(strSecond))
+        Assert.That(File.ReadAllText(strStore & "menu.dat"), Does.Contain(root.Nodes(0).FullPath & vbCrLf & root.Nodes(1).FullPath))
         ClickOn(frm.rmnuMoveDown)
         Assert.That(root.Nodes(1).Text, [Is].EqualTo(strSecond))
 
@@ -78,6 +79,7 @@ Public Class MainWindowTests
         Write(root.Nodes(0), "text")
         CallMember(frm.TreeView1, "OnAfterLabelEdit", New NodeLabelEditEventArgs(root.Nodes(0), "Renamed"))
         Assert.That(File.Exists(strStore & root.Text & " - Renamed.tdb"), [Is].True)
+        Assert.That(File.ReadAllText(strStore & "menu.dat"), Does.Contain(root.Text & " - Renamed"))
     End Sub
 
     <Test>
@@ -115,6 +117,7 @@ Public Class MainWindowTests
         Assert.That(frm.grpGalleryPreview.Visible, [Is].True)
         ClickOn(frm.picItemDelete2)
         Assert.That(frm.lstGallery.Items, [Is].EqualTo({"b.png", "c.png"}))
+        Assert.That(frm.txtPreview.Text, Does.StartWith(ChrW(&HFDEE) & "2" & ChrW(&HFDEE)))
         Assert.That(File.Exists(strImage & "3.g"), [Is].False)
     End Sub
 

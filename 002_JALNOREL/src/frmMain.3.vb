@@ -166,6 +166,7 @@ Partial Public Class frmMain
                 MsgBox("Error in building..." & vbNewLine & exp.Message)
             End Try
         Finally
+            Me.rollbackRenameContentFiles()
         End Try
     End Sub
 

@@ -543,6 +543,8 @@ Partial Public Class frmMain
 
         End Try
         ' The tree is saved even if the rename failed, because the exception is swallowed above.
+        ' The node takes its new label only after this event, so the label is put in first.
+        If e.Label IsNot Nothing Then e.Node.Text = e.Label
         SaveTree()
     End Sub
 

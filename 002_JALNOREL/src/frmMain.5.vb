@@ -72,7 +72,7 @@ Partial Public Class frmMain
             strNewText = strNewText.Substring(strNewText.IndexOf(ChrW(&HFDEE)) + 1)
         End While
         ' The header is the item count wrapped in two &HFDEE marks.
-        strNewText = ChrW(&HFDEE) & lstGallery.Items.Count & ChrW(&HFDEE)
+        strNewText = ChrW(&HFDEE) & lstGallery.Items.Count - 1 & ChrW(&HFDEE)
 
         iCounter = 1
         Dim strName, strTitle As String
@@ -133,6 +133,7 @@ Partial Public Class frmMain
             Next
             ' The selection follows the moved text, which now sits on the neighbour.
             TreeView1.SelectedNode = NodeToSwitch
+            SaveTree()
         End If
     End Sub
 
@@ -168,6 +169,7 @@ Partial Public Class frmMain
                 NodeToSwitch.Nodes.Add(arrNodeToSwitchSubChilds(i))
             Next
             TreeView1.SelectedNode = NodeToSwitch
+            SaveTree()
         End If
     End Sub
 
