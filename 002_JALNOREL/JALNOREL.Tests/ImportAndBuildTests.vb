@@ -65,6 +65,8 @@ Public Class ImportAndBuildTests
             Answering(Sub() ClickOn(frm.picAddPic), MakeFile("p.png", {1}))
             Assert.That(frm.txtPreview.Text, Does.Contain(ChrW(65001) & "p.png" & ChrW(65001)))
             Assert.That(File.Exists(frmMain.K_ROOT_SOTRE_PATH & "p.png"), [Is].True)
+            Dim strPreview As String = Application.StartupPath & "/temp/" & frm.TreeView1.SelectedNode.FullPath & ".html"
+            Assert.That(File.ReadAllText(strPreview), Does.Contain("<img src='file:///" & Path.Combine(Application.StartupPath, "temp-project", "p.png") & "'>"))
 
             ' A Movie or Music page asks for its file at once.
             frm.ddlPageType.SelectedIndex = 2

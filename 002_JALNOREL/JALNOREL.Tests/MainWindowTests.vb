@@ -44,6 +44,14 @@ Public Class MainWindowTests
         Assert.That(frm.TreeView1.Nodes(0).Text, [Is].EqualTo(frm.lblIndex.Text))
         Assert.That(frm.TreeView1.Nodes(0).Nodes.Count, [Is].EqualTo(3))
         Assert.That(File.Exists(strStore & "background.png"), [Is].True)
+        ' The editor and the tree keep their margins inside their group boxes at any window size.
+        For Each sz As Size In {frm.Size, New Size(1280, 900)}
+            frm.Size = sz
+            Application.DoEvents()
+            For Each ctl As Control In {frm.txtPreview, frm.TreeView1}
+                Assert.That(ctl.Parent.ClientRectangle.Contains(ctl.Bounds), [Is].True, ctl.Name & " " & ctl.Bounds.ToString())
+            Next
+        Next
     End Sub
 
     <Test>
@@ -115,6 +123,7 @@ Public Class MainWindowTests
 
         frm.lstGallery.SelectedIndex = 0
         Assert.That(frm.grpGalleryPreview.Visible, [Is].True)
+        Assert.That(frm.picGalleryPreview.Image, [Is].Not.Null)
         ClickOn(frm.picItemDelete2)
         Assert.That(frm.lstGallery.Items, [Is].EqualTo({"b.png", "c.png"}))
         Assert.That(frm.txtPreview.Text, Does.StartWith(ChrW(&HFDEE) & "2" & ChrW(&HFDEE)))
@@ -183,8 +192,6 @@ Public Class MainWindowTests
         frm.TreeView1.SelectedNode = frm.TreeView1.Nodes(0)
         frm.txtItem.Text = "Unsaved"
         ClickOn(frm.picItemAdd)
-        ' Mono's TreeView keeps a cleared node as SelectedNode, which Open's refresh cannot use.
-        frm.TreeView1.SelectedNode = Nothing
         Answering(Sub() ClickOn(frm.mnuOpenProject), strProject)
         Assert.That(frm.txtApplicationName.Text, [Is].EqualTo("Book"))
         Assert.That(frm.TreeView1.Nodes(0).Nodes.Cast(Of TreeNode).Select(Function(t) t.Text), Has.Member("Saved").And.No.Member("Unsaved"))

@@ -425,6 +425,8 @@ Partial Public Class frmMain
 
 
         If Not OpenFileDialog1.FileName = "" Then
+            ' Unselected first: Mono keeps a cleared node as SelectedNode, which the refresh below reads.
+            TreeView1.SelectedNode = Nothing
             TreeView1.Nodes.Clear()
             ' The gallery preview holds its image file open; it is released before the store files
             ' are deleted.

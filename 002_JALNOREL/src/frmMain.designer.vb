@@ -305,6 +305,7 @@ Partial Class frmMain
         Me.tabMain.SelectedIndex = 0
         Me.tabPreview.Controls.Add(Me.SplitContainer1)
         Me.tabPreview.Name = "tabPreview"
+        Me.tabPreview.Size = New Size(984, 588)
         Me.tabPreview.Text = "Content"
         Me.tabLogos.AutoScroll = True
         Me.tabLogos.Name = "tabLogos"
@@ -350,6 +351,7 @@ Partial Class frmMain
         Me.GroupBox2.Controls.Add(Me.picMoveDownMenu)
         Me.GroupBox2.Controls.Add(Me.TreeView1)
         Me.GroupBox2.Dock = DockStyle.Fill
+        Me.GroupBox2.Size = New Size(250, 588)
         Me.GroupBox2.Name = "GroupBox2"
         Me.GroupBox2.Text = "Pages"
         Me.lblIndex.AutoSize = True
@@ -424,6 +426,7 @@ Partial Class frmMain
         Me.GroupBox1.Controls.Add(Me.txtPreview)
         Me.GroupBox1.Controls.Add(Me.browser1)
         Me.GroupBox1.Dock = DockStyle.Fill
+        Me.GroupBox1.Size = New Size(730, 588)
         Me.GroupBox1.Name = "GroupBox1"
         Me.GroupBox1.Text = "Editor"
         Me.picCut.BorderStyle = BorderStyle.FixedSingle
