@@ -82,6 +82,10 @@ Public Class FormsTests
         Answering(Sub() ClickOn(editor.picThemeEdit1), MakeImage(5))
         Assert.That(WidthOf(strStore & "JALNOREL_icon.png"), [Is].EqualTo(5))
         Assert.That(editor.picTheme1.ImageLocation, [Is].EqualTo(strStore & "JALNOREL_icon.png"))
+        ' A name whose extension is none of the four still gets the picture.
+        Dim strOther As String = Path.Combine(Path.GetTempPath(), "jalnorel-forms.jpeg")
+        ImageAPI.saveFile(MakeImage(4), strOther)
+        Assert.That(WidthOf(strOther), [Is].EqualTo(4))
     End Sub
 
     <Test>
@@ -97,8 +101,16 @@ Public Class FormsTests
         logos.txtTimeLogo2.Text = "0"
         Assert.That(logos.chkActivateLogo2.Checked Or logos.picTheme2.Enabled, [Is].False)
 
+        ' A stored time is kept when the tab shows it again, here after a new image.
+        Call New Config().setValue("TimeLogo2", "5")
         Answering(Sub() ClickOn(logos.picThemeEdit3), MakeImage(6))
         Assert.That(WidthOf(strStore & "logo3.png"), [Is].EqualTo(6))
+        Assert.That(logos.txtTimeLogo2.Text & New Config().getValue("TimeLogo2"), [Is].EqualTo("55"))
+        ' Cancel keeps the slot's image, not the one picked before.
+        Dim strLogo4 As String = strStore & "logo4.png"
+        Dim before As String = If(File.Exists(strLogo4), Convert.ToBase64String(File.ReadAllBytes(strLogo4)), "")
+        Answering(Sub() ClickOn(logos.picThemeEdit4))
+        Assert.That(If(File.Exists(strLogo4), Convert.ToBase64String(File.ReadAllBytes(strLogo4)), ""), [Is].EqualTo(before))
     End Sub
 
     Private Sub ChooseLanguage(ByVal strName As String)

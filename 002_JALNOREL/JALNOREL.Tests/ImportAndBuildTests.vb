@@ -59,9 +59,9 @@ Public Class ImportAndBuildTests
                 Assert.That(frm.txtPreview.Text, Does.Contain(pair.Value(1)))
             Next
 
-            ' Entities and line breaks are kept, the title and the tags dropped.
-            Answering(Sub() ClickOn(frm.picAddHtml), MakeFile("a.html", Encoding.UTF8.GetBytes("<html><title>T</title><body>Web<br>&#1587;</body></html>")))
-            Assert.That(frm.txtPreview.Text, [Is].EqualTo("Web" & vbCrLf & "س" & vbCrLf))
+            ' Entities, even beyond 65535, and line breaks are kept, the title and the tags dropped.
+            Answering(Sub() ClickOn(frm.picAddHtml), MakeFile("a.html", Encoding.UTF8.GetBytes("<html><title>T</title><body>Web<br>&#1587;&#128512;</body></html>")))
+            Assert.That(frm.txtPreview.Text, [Is].EqualTo("Web" & vbCrLf & "س" & Char.ConvertFromUtf32(128512) & vbCrLf))
             Answering(Sub() ClickOn(frm.picAddPic), MakeFile("p.png", {1}))
             Assert.That(frm.txtPreview.Text, Does.Contain(ChrW(65001) & "p.png" & ChrW(65001)))
             Assert.That(File.Exists(frmMain.K_ROOT_SOTRE_PATH & "p.png"), [Is].True)
@@ -78,6 +78,10 @@ Public Class ImportAndBuildTests
             Answering(Sub() ClickOn(frm.picItemAdd), MakeFile("s.mid", {1}))
             Assert.That(frm.txtPreview.Text, [Is].EqualTo(ChrW(65002) & "s.mid" & ChrW(65002)))
             Assert.That(File.Exists(frmMain.K_ROOT_SOTRE_PATH & "s.mid"), [Is].True)
+            ' Cancelling the next page's file dialog adds no file, not even the one picked before.
+            frm.txtItem.Text = "Silent"
+            Answering(Sub() ClickOn(frm.picItemAdd))
+            Assert.That(frm.txtPreview.Text, [Is].Empty)
         End Using
     End Sub
 

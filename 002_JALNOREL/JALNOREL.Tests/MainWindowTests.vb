@@ -76,6 +76,9 @@ Public Class MainWindowTests
         Assert.That(File.Exists(strOther & ".tdb"), [Is].True)
 
         Dim strFirst As String = root.Nodes(0).Text, strSecond As String = root.Nodes(1).Text
+        ' The top page has no parent to move within.
+        frm.TreeView1.SelectedNode = root
+        ClickOn(frm.picMoveUpMenu)
         frm.TreeView1.SelectedNode = root.Nodes(1)
         ClickOn(frm.picMoveUpMenu)
         Assert.That(root.Nodes(0).Text, [Is].EqualTo(strSecond))
@@ -86,6 +89,9 @@ Public Class MainWindowTests
         ' Renaming in place moves the page's file to the new name.
         Write(root.Nodes(0), "text")
         CallMember(frm.TreeView1, "OnAfterLabelEdit", New NodeLabelEditEventArgs(root.Nodes(0), "Renamed"))
+        Assert.That(File.Exists(strStore & root.Text & " - Renamed.tdb"), [Is].True)
+        ' A cancelled edit has no label and leaves the file as it is.
+        CallMember(frm.TreeView1, "OnAfterLabelEdit", New NodeLabelEditEventArgs(root.Nodes(0)))
         Assert.That(File.Exists(strStore & root.Text & " - Renamed.tdb"), [Is].True)
         Assert.That(File.ReadAllText(strStore & "menu.dat"), Does.Contain(root.Text & " - Renamed"))
     End Sub
@@ -102,6 +108,13 @@ Public Class MainWindowTests
         ClickOn(frm.picInsertDate)
         Assert.That(File.ReadAllText(strFile & ".tdb"), Does.StartWith(ChrW(&HFDED) & "ltr").And.Contain(Now.ToLongDateString()))
         Assert.That(File.ReadAllText(strHtml), Does.Contain("<td dir='ltr' align='left'>"))
+
+        ' Cut and copy with nothing selected leave the text as it is.
+        Dim strText As String = frm.txtPreview.Text
+        frm.txtPreview.SelectionLength = 0
+        ClickOn(frm.picCopy)
+        ClickOn(frm.picCut)
+        Assert.That(frm.txtPreview.Text, [Is].EqualTo(strText))
     End Sub
 
     <Test>
@@ -124,6 +137,12 @@ Public Class MainWindowTests
         frm.lstGallery.SelectedIndex = 0
         Assert.That(frm.grpGalleryPreview.Visible, [Is].True)
         Assert.That(frm.picGalleryPreview.Image, [Is].Not.Null)
+        ' Saving lets go of the previewed image, which no longer stays in the box.
+        frm.txtApplicationName.Text = "Gallery"
+        frm.folderSaver.SelectedPath = strDir
+        Answering(Sub() ClickOn(frm.mnuSaveAsProject), DialogResult.OK, DialogResult.OK)
+        Assert.That(frm.picGalleryPreview.Image, [Is].Null)
+        frm.lstGallery.SelectedIndex = 0
         ClickOn(frm.picItemDelete2)
         Assert.That(frm.lstGallery.Items, [Is].EqualTo({"b.png", "c.png"}))
         Assert.That(frm.txtPreview.Text, Does.StartWith(ChrW(&HFDEE) & "2" & ChrW(&HFDEE)))
@@ -174,6 +193,12 @@ Public Class MainWindowTests
         Answering(Sub() ClickOn(frm.picBackButton), MakeImage("back.png"))
         Assert.That(File.Exists(strStore & "back.png"), [Is].True)
         Assert.That(frm.picBackButton.ImageLocation, [Is].EqualTo(strStore & "back.png"))
+        ' Cancel after that choice changes no picture.
+        For Each pair In {Tuple.Create(frm.picHelp, "help.png"), Tuple.Create(frm.picIconEdit, "JALNOREL_icon.png"), Tuple.Create(frm.picBackgroundEdit, "background.png")}
+            Dim before As String = If(File.Exists(strStore & pair.Item2), Convert.ToBase64String(File.ReadAllBytes(strStore & pair.Item2)), "")
+            Answering(Sub() ClickOn(pair.Item1))
+            Assert.That(If(File.Exists(strStore & pair.Item2), Convert.ToBase64String(File.ReadAllBytes(strStore & pair.Item2)), ""), [Is].EqualTo(before), pair.Item2)
+        Next
     End Sub
 
     <Test>
@@ -195,6 +220,12 @@ Public Class MainWindowTests
         Answering(Sub() ClickOn(frm.mnuOpenProject), strProject)
         Assert.That(frm.txtApplicationName.Text, [Is].EqualTo("Book"))
         Assert.That(frm.TreeView1.Nodes(0).Nodes.Cast(Of TreeNode).Select(Function(t) t.Text), Has.Member("Saved").And.No.Member("Unsaved"))
+        ' Cancelling Open keeps the work in hand.
+        frm.TreeView1.SelectedNode = frm.TreeView1.Nodes(0)
+        frm.txtItem.Text = "Unsaved"
+        ClickOn(frm.picItemAdd)
+        Answering(Sub() ClickOn(frm.mnuOpenProject))
+        Assert.That(frm.TreeView1.Nodes(0).Nodes.Cast(Of TreeNode).Select(Function(t) t.Text), Has.Member("Unsaved"))
 
         Answering(Sub() ClickOn(frm.mnuNew), DialogResult.OK)
         Assert.That(frm.TreeView1.Nodes(0).Nodes.Count, [Is].EqualTo(3))

@@ -24,16 +24,24 @@ Public Class SpellCheckTests
     Public Sub SpellCheckSelectsAnUnknownWordAndConfirmReplacesIt()
         Using frm As New frmMain
             frm.Show()
-            frm.txtPreview.Text = "این کتابث خوب است"
+            frm.txtPreview.Text = "این کتابثث دفترث دفترث"
             ClickOn(frm.picSpellChecker)
             Assert.That(TickUntil(Function() frm.lstSuggestion.Visible), [Is].True)
-            Assert.That(frm.txtPreview.SelectedText, [Is].EqualTo("کتابث"))
+            Assert.That(frm.txtPreview.SelectedText, [Is].EqualTo("کتابثث"))
             Assert.That(frm.lstSuggestion.Items, Has.Member("کتاب"))
 
             frm.lstSuggestion.SelectedItem = "کتاب"
             ClickOn(frm.picConfirmSuggestion)
+            ' The shorter word moves the next unknown word, which is still taken from its own place.
+            Assert.That(TickUntil(Function() frm.lstSuggestion.Visible), [Is].True)
+            Assert.That(frm.txtPreview.SelectionStart, [Is].EqualTo("این کتاب ".Length))
+            For i As Integer = 1 To 2
+                frm.lstSuggestion.SelectedItem = "دفتر"
+                ClickOn(frm.picConfirmSuggestion)
+                TickUntil(Function() frm.lstSuggestion.Visible Or frm.picSuggestionDone.Visible)
+            Next
             Assert.That(TickUntil(Function() frm.picSuggestionDone.Visible), [Is].True)
-            Assert.That(frm.txtPreview.Text, [Is].EqualTo("این کتاب خوب است"))
+            Assert.That(frm.txtPreview.Text, [Is].EqualTo("این کتاب دفتر دفتر"))
             Assert.That(frm.lstSuggestion.Visible, [Is].False)
         End Using
     End Sub
@@ -51,7 +59,10 @@ Public Class SpellCheckTests
 
             ClickOn(frm.picIgnoreSuggestion)
             Assert.That(TickUntil(Function() frm.txtPreview.SelectedText = "دفترث" AndAlso frm.lstSuggestion.Visible), [Is].True)
+            ' Cancel ends the checker's thread.
+            Dim checker As Threading.Thread = GetType(frmMain).GetField("threadSpellChecker", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(frm)
             ClickOn(frm.picCancelSuggestion)
+            Assert.That(checker.Join(5000), [Is].True)
             Assert.That(TickUntil(Function() Not frm.txtPreview.ReadOnly), [Is].True)
             Assert.That(frm.lstSuggestion.Visible Or frm.picSuggestionDone.Visible, [Is].False)
         End Using

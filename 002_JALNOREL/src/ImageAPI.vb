@@ -10,22 +10,23 @@ Public Class ImageAPI
 			Exit Sub
 		End If
 		Dim type As String = dest.Substring(dest.Length - 3).ToLower
-		Dim img As Drawing.Image = Drawing.Image.FromFile(source)
-		If File.Exists(dest) Then
-			File.Delete(dest)
-		End If
-		' Any other extension writes nothing, after dest has already been deleted.
-		Select Case type
-			Case "gif"
-				img.Save(dest, ImageFormat.Gif)
-			Case "png"
-				' PNG targets are byte copies, so the file keeps the source's encoding.
-				File.Copy(source, dest, True)
-			Case "jpg"
-				img.Save(dest, ImageFormat.Jpeg)
-			Case "bmp"
-				img.Save(dest, ImageFormat.Bmp)
-		End Select
-		img.Dispose()
+		Using img As Drawing.Image = Drawing.Image.FromFile(source)
+			If File.Exists(dest) Then
+				File.Delete(dest)
+			End If
+			' Any other extension keeps the source's own image format.
+			Select Case type
+				Case "gif"
+					img.Save(dest, ImageFormat.Gif)
+				Case "png"
+					img.Save(dest, ImageFormat.Png)
+				Case "jpg"
+					img.Save(dest, ImageFormat.Jpeg)
+				Case "bmp"
+					img.Save(dest, ImageFormat.Bmp)
+				Case Else
+					img.Save(dest)
+			End Select
+		End Using
 	End Sub
 End Class

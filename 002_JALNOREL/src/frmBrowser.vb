@@ -59,8 +59,7 @@ Partial Public Class frmBrowser
         ' FilterFile uses the dialog filter syntax, e.g. "Text|*.txt". It is applied on every
         ' click, so later changes take effect.
         OpenFileDialog1.Filter = strFilterFile
-        OpenFileDialog1.ShowDialog()
-        If Not (OpenFileDialog1.FileName Is Nothing) Then
+        If OpenFileDialog1.ShowDialog() = DialogResult.OK Then
             txtSimpleFilePath.Text = OpenFileDialog1.FileName
             ' The path is stored before raising OnSelectFile so handlers can read SelectedPath and
             ' SelectedContentFile.

@@ -7,7 +7,7 @@ Partial Public Class frmIcon
         picTheme1.ImageLocation = frmMain.K_ROOT_SOTRE_PATH & "JALNOREL_icon.png"
     End Sub
     Private Sub saveTheme(ByVal themeNo As Integer)
-        OpenFileDialog1.ShowDialog()
+        If OpenFileDialog1.ShowDialog() <> DialogResult.OK Then Return
         Dim path As String = OpenFileDialog1.FileName
         ' An empty name means no file was chosen, so the current icon stays.
         If path = "" Then
@@ -16,6 +16,7 @@ Partial Public Class frmIcon
         Try
             Call ImageAPI.saveFile(path, frmMain.K_ROOT_SOTRE_PATH & "JALNOREL_icon.png")
         Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
 
         ' Reloads the picture from the stored file, even when copying failed.

@@ -41,7 +41,7 @@ Partial Public Class frmLogos
     End Sub
 
     Private Sub saveTheme(ByVal themeNo As Integer)
-        OpenFileDialog1.ShowDialog()
+        If OpenFileDialog1.ShowDialog() <> DialogResult.OK Then Return
         Dim fileName As String = OpenFileDialog1.FileName
         ' An empty name means no file was picked; the stored logo is left as it is.
         If fileName = "" Then
@@ -51,7 +51,7 @@ Partial Public Class frmLogos
             ' The copy is stored as logoN.png, the name showForm loads from.
             ImageAPI.saveFile(fileName, frmMain.K_ROOT_SOTRE_PATH & "logo" & themeNo & ".png")
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
 
         Call showForm()
@@ -139,9 +139,9 @@ Partial Public Class frmLogos
 
     Private Sub enable_disable_logo(ByVal iLogoId As Integer)
         If (CType(Me.grpGroupBoxLogo.Controls.Find("chkActivateLogo" & iLogoId, True)(0), CheckBox)).Checked Then
-            ' Checking sets a default of 3 seconds, and unchecking writes 0; the Text change
-            ' raises TextChanged, which saves the value.
-            CType(Me.grpGroupBoxLogo.Controls.Find("txtTimeLogo" & iLogoId, True)(0), TextBox).Text = 3
+            ' Checking gives a logo with no time a default of 3 seconds, and unchecking writes 0;
+            ' the Text change raises TextChanged, which saves the value.
+            If Val(CType(Me.grpGroupBoxLogo.Controls.Find("txtTimeLogo" & iLogoId, True)(0), TextBox).Text) <= 0 Then CType(Me.grpGroupBoxLogo.Controls.Find("txtTimeLogo" & iLogoId, True)(0), TextBox).Text = 3
             CType(Me.grpGroupBoxLogo.Controls.Find("txtTimeLogo" & iLogoId, True)(0), TextBox).Enabled = True
         Else
             CType(Me.grpGroupBoxLogo.Controls.Find("txtTimeLogo" & iLogoId, True)(0), TextBox).Text = 0

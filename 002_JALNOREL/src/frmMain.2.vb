@@ -161,9 +161,9 @@ Partial Public Class frmMain
             MsgBox("لطفا یک آیتم را انتخاب نمایید")
             Exit Sub
         End If
-        ' Selects the first node in pre-order whose text equals the typed text, so an earlier node
+        ' Selects the first node in pre-order whose text equals the added text, so an earlier node
         ' with the same name wins.
-        TreeView1.SelectedNode = getSelectedNode(TreeView1.Nodes, txtItem.Text)
+        TreeView1.SelectedNode = getSelectedNode(TreeView1.Nodes, txtItem.Text.Replace("-", ""))
         txtItem.Text = ""
         SaveTree()
 
@@ -276,17 +276,21 @@ Partial Public Class frmMain
             strNode = strNode.Trim()
             Dim tempString As String = strNode
             ' The first node's prefix is checked first. Each line under one node gets the other
-            ' node's prefix, and its content file is moved to match. With first "Index\A" and
-            ' second "Index\B", "Index\A\x" becomes "Index\B\x".
+            ' node's prefix, and its content file is moved to match, through a "~" name so the two
+            ' nodes' files do not meet. With first "Index\A" and second "Index\B", "Index\A\x"
+            ' becomes "Index\B\x".
             If strNode.StartsWith(firstNode.FullPath) Then
                 tempString = secondNode.FullPath & strNode.Remove(0, firstNode.FullPath.Length)
-                File.Move(K_ROOT_SOTRE_PATH & strNode & file_exe, K_ROOT_SOTRE_PATH & tempString & file_exe)
+                If File.Exists(K_ROOT_SOTRE_PATH & strNode & file_exe) Then File.Move(K_ROOT_SOTRE_PATH & strNode & file_exe, K_ROOT_SOTRE_PATH & tempString & file_exe & "~")
             ElseIf strNode.StartsWith(secondNode.FullPath) Then
                 tempString = firstNode.FullPath & strNode.Remove(0, secondNode.FullPath.Length)
-                File.Move(K_ROOT_SOTRE_PATH & strNode & file_exe, K_ROOT_SOTRE_PATH & tempString & file_exe)
+                If File.Exists(K_ROOT_SOTRE_PATH & strNode & file_exe) Then File.Move(K_ROOT_SOTRE_PATH & strNode & file_exe, K_ROOT_SOTRE_PATH & tempString & file_exe & "~")
             End If
-            output &= tempString
+            output &= tempString & vbCrLf
 
+        Next
+        For Each strFile As String In Directory.GetFiles(K_ROOT_SOTRE_PATH, "*" & file_exe & "~")
+            File.Move(strFile, strFile.TrimEnd("~"c))
         Next
 
         TreeView1.Nodes.Clear()

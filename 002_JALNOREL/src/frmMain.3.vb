@@ -123,7 +123,7 @@ Partial Public Class frmMain
                 For Each strError As String In strOutput.Split(vbNewLine)
                     Me.lstResult.Items.Add(strError.Replace(vbCr, "").Replace(Chr(10), "").Replace(vbNewLine, ""))
                 Next
-                System.Diagnostics.Process.Start(objStartInfo)
+                objProcess.WaitForExit()
 
                 objProcess.Close()
 
@@ -181,7 +181,7 @@ Partial Public Class frmMain
 
     Private Sub regSrv()
         Try
-            Dim strFileName As String = "%SystemRoot%/System32/MSVCP71.DLL"
+            Dim strFileName As String = Environment.ExpandEnvironmentVariables("%SystemRoot%/System32/MSVCP71.DLL")
             If File.Exists(strFileName) = False Then
                 File.Copy(System.Windows.Forms.Application.StartupPath & "/MSVCP71.DLL", strFileName)
                 Dim objProccess As New Process
@@ -194,7 +194,7 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub picBrowse_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles picBrowse.Click
-        Me.FolderBrowserDialog1.ShowDialog()
+        If Me.FolderBrowserDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
         Dim stFolder As String = Me.FolderBrowserDialog1.SelectedPath
         If stFolder IsNot Nothing Then
             Me.txtJarFolder.Text = stFolder
@@ -247,6 +247,7 @@ Partial Public Class frmMain
                     WritePasswordTemplate:="", Format:=0)
         Catch exp As Exception
             MsgBox("متاسفانه فايل مورد نظر غير قابل خواندن مي باشد")
+            wrdApp.Quit()
             Return ""
         End Try
 
@@ -286,6 +287,7 @@ Partial Public Class frmMain
         Me.grpGalleryPreview.Visible = False
         If Me.picGalleryPreview.Image IsNot Nothing Then
             Me.picGalleryPreview.Image.Dispose()
+            Me.picGalleryPreview.Image = Nothing
         End If
         If isPreview Then
             Me.saveAndRefreshBrowser()
@@ -480,6 +482,8 @@ Partial Public Class frmMain
         _g.FillRectangle(Brushes.Transparent, 0, 0, round(objRec.Width), round(objRec.Height))
         _g.DrawString(ch, fnt, objBrush, CSng(intWidth), 0, StringFormat.GenericTypographic)
         objBitmap.Save(strPath)
+        _g.Dispose()
+        objBitmap.Dispose()
     End Sub
 
     ''convert sngle to integer
@@ -505,7 +509,9 @@ Partial Public Class frmMain
                 Dim fnt1 As New Font(fontName, Convert.ToSingle(fontSize), GraphicsUnit.Pixel)
                 For Each intChar As Integer In arr
                     Try
-                        Me.saveCharImage(ChrW(intChar), fnt1, Me.CreateGraphics, intTempIndex + 1)
+                        Using g As Graphics = Me.CreateGraphics
+                            Me.saveCharImage(ChrW(intChar), fnt1, g, intTempIndex + 1)
+                        End Using
                     Catch exp As Exception
                     End Try
                 Next

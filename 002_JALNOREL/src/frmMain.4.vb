@@ -76,7 +76,7 @@ Partial Public Class frmMain
     ''' iStartSelect, iLengthSelect, arrSuggestions and bolSuggestionEnd.
     ''' </summary>
     Private Sub picSpellChecker_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles picSpellChecker.Click
-        Dim objSpellChecker As spellChecker = New spellChecker(txtPreview.Text, Me)
+        objSpellChecker = New spellChecker(txtPreview.Text, Me)
         threadSpellChecker = New Thread(AddressOf objSpellChecker.check)
 
         threadSpellChecker.Start()
@@ -87,7 +87,6 @@ Partial Public Class frmMain
             txtPreview.Text = ""
             lstGallery.Items.Clear()
             lstResult.Items.Clear()
-            Me.InitializeComponent()
         End If
     End Sub
 
@@ -184,11 +183,12 @@ Partial Public Class frmMain
     End Sub
 
     ''' <summary>
-    ''' Setting bolSuggestionEnd makes the next tick unlock the editor, and clearing
-    ''' threadSpellChecker keeps the done icon hidden.
+    ''' The checker is switched off and resumed, so its thread ends. Setting bolSuggestionEnd makes
+    ''' the next tick unlock the editor, and clearing threadSpellChecker keeps the done icon hidden.
     ''' </summary>
     Private Sub picCancelSuggestion_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles picCancelSuggestion.Click
-        threadSpellChecker.Suspend()
+        objSpellChecker.bolActivate = False
+        threadSpellChecker.Resume()
         threadSpellChecker = Nothing
         bolSuggestionEnd = True
         panelSuggestion.Visible = False
@@ -197,7 +197,7 @@ Partial Public Class frmMain
     Private Sub picCut_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles picCut.Click
         Dim strContent As String = txtPreview.Text
         strContent = strContent.Substring(txtPreview.SelectionStart, txtPreview.SelectionLength)
-        Clipboard.SetText(strContent)
+        If strContent <> "" Then Clipboard.SetText(strContent)
         txtPreview.SelectionStart = txtPreview.SelectionStart
         txtPreview.Text = txtPreview.Text.Remove(txtPreview.SelectionStart, txtPreview.SelectionLength)
     End Sub
@@ -205,7 +205,7 @@ Partial Public Class frmMain
     Private Sub picCopy_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles picCopy.Click
         Dim strContent As String = txtPreview.Text
         strContent = strContent.Substring(txtPreview.SelectionStart, txtPreview.SelectionLength)
-        Clipboard.SetText(strContent)
+        If strContent <> "" Then Clipboard.SetText(strContent)
         txtPreview.SelectionStart = txtPreview.SelectionStart
     End Sub
 
@@ -238,7 +238,7 @@ Partial Public Class frmMain
 
     Private Sub AddMusic()
         OpenFileDialog1.Filter = "Audio files(wav,jts,mid,amr,awb,kar)|*.wav;*.jts;*.mid;*.amr;*.awb;*.kar"
-        OpenFileDialog1.ShowDialog()
+        If OpenFileDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
         If OpenFileDialog1.FileName = "" Then Exit Sub
 
         Dim objFileInfo As New FileInfo(OpenFileDialog1.FileName)
@@ -254,7 +254,7 @@ Partial Public Class frmMain
 
     Private Sub AddMovie()
         OpenFileDialog1.Filter = "Video files(mp4,mpg,3gp)|*.mp4;*.mpg;*.3gp"
-        OpenFileDialog1.ShowDialog()
+        If OpenFileDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
 
         If OpenFileDialog1.FileName = "" Then Exit Sub
 
@@ -271,7 +271,7 @@ Partial Public Class frmMain
     ''' </summary>
     Private Sub AddWord_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles picAddWord.Click
         OpenFileDialog1.Filter = "Word Document(doc)|*.doc"
-        OpenFileDialog1.ShowDialog()
+        If OpenFileDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
         If OpenFileDialog1.FileName = "" Then Exit Sub
         Dim objReader As New OfficeFileReader.OfficeFileReader
         Dim strResult As String = ""
@@ -281,7 +281,7 @@ Partial Public Class frmMain
 
     Private Sub picAddPowerpoint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles picAddPowerpoint.Click
         OpenFileDialog1.Filter = "Microsoft PowerPoint(.ppt)|*.ppt"
-        OpenFileDialog1.ShowDialog()
+        If OpenFileDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
         If OpenFileDialog1.FileName = "" Then Exit Sub
         Dim objReader As New OfficeFileReader.OfficeFileReader
         Dim strResult As String = ""
@@ -291,7 +291,7 @@ Partial Public Class frmMain
 
     Private Sub picAddExcel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles picAddExcel.Click
         OpenFileDialog1.Filter = "Microsoft Excel(.xls)|*.xls"
-        OpenFileDialog1.ShowDialog()
+        If OpenFileDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
         If OpenFileDialog1.FileName = "" Then Exit Sub
         Dim objReader As New OfficeFileReader.OfficeFileReader
         Dim strResult As String = ""
@@ -311,7 +311,7 @@ Partial Public Class frmMain
 
     Private Sub picAddHtml_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles picAddHtml.Click
         OpenFileDialog1.Filter = "Web Page|*.html;*.htm"
-        OpenFileDialog1.ShowDialog()
+        If OpenFileDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
         If OpenFileDialog1.FileName = "" Then Exit Sub
 
         Dim allLines As String = getStringFromFile(OpenFileDialog1.FileName)
@@ -323,7 +323,7 @@ Partial Public Class frmMain
         objMatch = objReg.Matches(allLines)
         Dim i As Integer
         For i = 0 To objMatch.Count - 1
-            allLines = allLines.Replace(objMatch(i).Groups(0).Value, ChrW(Val(objMatch(i).Groups(0).Value.Replace("&#", "").Replace(";", ""))))
+            allLines = allLines.Replace(objMatch(i).Groups(0).Value, Char.ConvertFromUtf32(Val(objMatch(i).Groups(0).Value.Replace("&#", "").Replace(";", ""))))
         Next
         ' Line breaks are turned into CRLF before tags are stripped, otherwise the line structure
         ' would be lost.
@@ -380,7 +380,7 @@ Partial Public Class frmMain
 
     Private Sub picAddPDF_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles picAddPDF.Click
         OpenFileDialog1.Filter = "Adobe PDF|*.pdf"
-        OpenFileDialog1.ShowDialog()
+        If OpenFileDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
         If OpenFileDialog1.FileName = "" Then Exit Sub
         Dim objReader As New OfficeFileReader.OfficeFileReader
         Dim strResult As String = ""
@@ -391,7 +391,7 @@ Partial Public Class frmMain
 
     Private Sub picAddPic_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles picAddPic.Click
         OpenFileDialog1.Filter = "All Images(jpg,gif,png,bmp)|*.jpg;*.gif;*.png;*.bmp"
-        OpenFileDialog1.ShowDialog()
+        If OpenFileDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
         If OpenFileDialog1.FileName = "" Then Exit Sub
 
         Dim objFileInfo As New FileInfo(OpenFileDialog1.FileName)
@@ -421,7 +421,7 @@ Partial Public Class frmMain
     Private Sub OpenToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuOpenProject.Click
         Dim strFilterSave As String = OpenFileDialog1.Filter
         OpenFileDialog1.Filter = "M-CMS Project|*.jalnorel"
-        OpenFileDialog1.ShowDialog()
+        If OpenFileDialog1.ShowDialog() <> DialogResult.OK Then OpenFileDialog1.FileName = ""
 
 
         If Not OpenFileDialog1.FileName = "" Then
@@ -430,7 +430,7 @@ Partial Public Class frmMain
             TreeView1.Nodes.Clear()
             ' The gallery preview holds its image file open; it is released before the store files
             ' are deleted.
-            If Not picGalleryPreview.Image Is Nothing Then picGalleryPreview.Image.Dispose()
+            If Not picGalleryPreview.Image Is Nothing Then picGalleryPreview.Image.Dispose() : picGalleryPreview.Image = Nothing
             Dim fi As FileInfo
             fi = New FileInfo(OpenFileDialog1.FileName)
             project_path = fi.DirectoryName
@@ -471,7 +471,7 @@ Partial Public Class frmMain
         Else
 
             If project_path = "" Then
-                folderSaver.ShowDialog()
+                If folderSaver.ShowDialog() <> DialogResult.OK Then Exit Sub
                 If folderSaver.SelectedPath = "" Then Exit Sub
                 project_path = folderSaver.SelectedPath & "/" & txtApplicationName.Text
             End If
@@ -490,7 +490,7 @@ Partial Public Class frmMain
             Exit Sub
         Else
 
-            folderSaver.ShowDialog()
+            If folderSaver.ShowDialog() <> DialogResult.OK Then Exit Sub
             If folderSaver.SelectedPath = "" Then Exit Sub
             project_path = folderSaver.SelectedPath & "/" & txtApplicationName.Text
             saveProject()
@@ -499,7 +499,7 @@ Partial Public Class frmMain
 
     Private Sub saveProject()
         'Clear the content of the project
-        If Not picGalleryPreview.Image Is Nothing Then picGalleryPreview.Image.Dispose()
+        If Not picGalleryPreview.Image Is Nothing Then picGalleryPreview.Image.Dispose() : picGalleryPreview.Image = Nothing
 
         ' The project folder's top-level files are replaced by the store contents, so files
         ' deleted from the project since the last save do not remain.
@@ -534,7 +534,7 @@ Partial Public Class frmMain
     Private Sub TreeView1_AfterLabelEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.NodeLabelEditEventArgs) Handles TreeView1.AfterLabelEdit
         Try
             Dim strNodeInfoFilePath As String = K_ROOT_SOTRE_PATH & getSelectedIndex(NodePart.FileName) & file_exe
-            If File.Exists(strNodeInfoFilePath) Then
+            If File.Exists(strNodeInfoFilePath) AndAlso e.Label IsNot Nothing Then
                 Dim strSelectedIndex = getSelectedIndex(NodePart.FileName)
                 ' The kept prefix runs to one character past the last "-", e.g. "5-xOld" keeps
                 ' "5-x" and becomes "5-xNew".
@@ -612,7 +612,7 @@ Partial Public Class frmMain
     ''' image; copies are stored as "g_index_n.g" with n starting at 1.
     ''' </summary>
     Private Sub showGalleryPage()
-        OpenFileDialog_Gallery.ShowDialog()
+        If OpenFileDialog_Gallery.ShowDialog() <> DialogResult.OK Then Exit Sub
         If OpenFileDialog_Gallery.FileNames.Length = 0 Then Exit Sub
         Dim objFilePath As String
         Dim objFile As FileInfo
@@ -638,7 +638,7 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub picItemAdd2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles picItemAdd2.Click
-        OpenFileDialog_Gallery.ShowDialog()
+        If OpenFileDialog_Gallery.ShowDialog() <> DialogResult.OK Then Exit Sub
         If OpenFileDialog_Gallery.FileNames.Length = 0 Then Exit Sub
         Dim strContent As String = txtPreview.Text
         ' Everything up to the last marker is dropped, leaving only the existing entries.
@@ -695,7 +695,7 @@ Partial Public Class frmMain
 
             ' Image.FromFile keeps the file locked, so the previous image is disposed before
             ' loading another one.
-            If Not picGalleryPreview.Image Is Nothing Then picGalleryPreview.Image.Dispose()
+            If Not picGalleryPreview.Image Is Nothing Then picGalleryPreview.Image.Dispose() : picGalleryPreview.Image = Nothing
             ' SelectedIndex + 1 matches the 1-based file numbering used when the images were
             ' copied.
             Dim strFilePath As String = K_ROOT_SOTRE_PATH & "g_" & getSelectedIndex(NodePart.FileName) & "_" & lstGallery.SelectedIndex + 1 & ".g"
@@ -708,7 +708,7 @@ Partial Public Class frmMain
 
     Private Sub picClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles picClose.Click
         ' Disposing releases the lock on the gallery file so it can be replaced or deleted later.
-        If Not picGalleryPreview.Image Is Nothing Then picGalleryPreview.Image.Dispose()
+        If Not picGalleryPreview.Image Is Nothing Then picGalleryPreview.Image.Dispose() : picGalleryPreview.Image = Nothing
         grpGalleryPreview.Visible = False
     End Sub
 

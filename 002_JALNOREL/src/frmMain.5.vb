@@ -36,6 +36,7 @@ Partial Public Class frmMain
 
         If picGalleryPreview.Image IsNot Nothing Then
             picGalleryPreview.Image.Dispose()
+            picGalleryPreview.Image = Nothing
         End If
         grpGalleryPreview.Visible = False
 
@@ -99,10 +100,10 @@ Partial Public Class frmMain
 
     ''' <summary>
     ''' Swaps the text and children with the previous sibling instead of moving the node objects.
-    ''' SelectedNode must be set and must have a Parent.
+    ''' Nothing moves unless SelectedNode is set and has a Parent.
     ''' </summary>
     Sub MoveUp_tree_item()
-        If TreeView1.SelectedNode.Index > 0 And TreeView1.SelectedNode.Parent.Nodes.Count > 1 Then
+        If TreeView1.SelectedNode IsNot Nothing AndAlso TreeView1.SelectedNode.Parent IsNot Nothing AndAlso TreeView1.SelectedNode.Index > 0 AndAlso TreeView1.SelectedNode.Parent.Nodes.Count > 1 Then
             Dim strText As String = TreeView1.SelectedNode.Text
             Dim NodeToSwitch As Windows.Forms.TreeNode = TreeView1.SelectedNode.Parent.Nodes(TreeView1.SelectedNode.Index - 1)
 
@@ -141,7 +142,7 @@ Partial Public Class frmMain
     ''' Mirror of MoveUp_tree_item, swapping with the next sibling.
     ''' </summary>
     Sub MoveDown_tree_item()
-        If TreeView1.SelectedNode.Index + 1 < TreeView1.SelectedNode.Parent.Nodes.Count And TreeView1.SelectedNode.Parent.Nodes.Count > 1 Then
+        If TreeView1.SelectedNode IsNot Nothing AndAlso TreeView1.SelectedNode.Parent IsNot Nothing AndAlso TreeView1.SelectedNode.Index + 1 < TreeView1.SelectedNode.Parent.Nodes.Count AndAlso TreeView1.SelectedNode.Parent.Nodes.Count > 1 Then
             Dim strText As String = TreeView1.SelectedNode.Text
             Dim NodeToSwitch As Windows.Forms.TreeNode = TreeView1.SelectedNode.Parent.Nodes(TreeView1.SelectedNode.Index + 1)
 
@@ -201,11 +202,11 @@ Partial Public Class frmMain
 
     ''' <summary>
     ''' Copies the chosen image into the store under picName, which overrides the default icon. A
-    ''' failed save is ignored and the previews are reloaded either way.
+    ''' failed save is reported and the previews are reloaded either way.
     ''' </summary>
     Private Sub change_custom_icons(ByVal picName As String)
 
-        OpenFileDialog1.ShowDialog()
+        If OpenFileDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
         Dim strPath As String = OpenFileDialog1.FileName
 
         ' An empty file name means nothing was chosen.
@@ -216,7 +217,7 @@ Partial Public Class frmMain
         Try
             ImageAPI.saveFile(strPath, K_ROOT_SOTRE_PATH & picName)
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
 
         loadIconAndBackground()
@@ -225,7 +226,7 @@ Partial Public Class frmMain
 
     Private Sub picIconEdit1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles picIconEdit.Click
 
-        OpenFileDialog1.ShowDialog()
+        If OpenFileDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
         Dim strPath As String = OpenFileDialog1.FileName
 
         If strPath = "" Then Exit Sub
@@ -233,7 +234,7 @@ Partial Public Class frmMain
         Try
             ImageAPI.saveFile(strPath, K_ROOT_SOTRE_PATH & "JALNOREL_icon.png")
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
 
         loadIconAndBackground()
@@ -273,7 +274,7 @@ Partial Public Class frmMain
     End Function
 
     Private Sub picBackgroundEdit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles picBackgroundEdit.Click
-        OpenFileDialog1.ShowDialog()
+        If OpenFileDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
         Dim strPath As String = OpenFileDialog1.FileName
 
         If strPath = "" Then Exit Sub
@@ -281,7 +282,7 @@ Partial Public Class frmMain
         Try
             ImageAPI.saveFile(strPath, K_ROOT_SOTRE_PATH & "background.png")
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
 
         loadIconAndBackground()
@@ -444,7 +445,8 @@ Partial Public Class frmMain
         If arrSaveLevelNodes.Count = 0 Then Return itm
 
         strTemp = arrSaveLevelNodes.Item(0)
-        ' The first cached item must contain "-", or Substring(0, -1) throws.
+        ' A top-level item, with no "-", has no parent to move to.
+        If strTemp.IndexOf("-") = -1 Then Return itm
         Dim strParentWithNumber As String = strTemp.Substring(0, strTemp.LastIndexOf("-")).Trim
         If strTemp.IndexOf("-") > -1 Then
             strTemp = strTemp.Substring(0, strTemp.LastIndexOf("-")).Trim

@@ -151,6 +151,7 @@ Partial Public Class frmMain
 
     ''---Spell Checker
     Private threadSpellChecker As Thread
+    Private objSpellChecker As spellChecker
 
     ''' <summary>
     ''' Starts at -1, a value no text position can take, so an unset holder can be told apart from a

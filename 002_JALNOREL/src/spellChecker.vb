@@ -22,6 +22,7 @@ Public Class spellChecker
     Public Sub check()
         objFormParent.bolSuggestionEnd = False
         Dim iStartIndex As Integer = 0
+        Dim iTextLength As Integer = objFormParent.txtPreview.Text.Length
         ' Line breaks were turned into spaces in the constructor, so splitting on spaces alone
         ' yields single words.
         For Each word As String In strWords.Split(" ")
@@ -37,7 +38,7 @@ Public Class spellChecker
 
                     Dim iStart As Integer = objFormParent.txtPreview.Text.IndexOf(word, iStartIndex)
                     Dim iEnd As Integer = objFormParent.txtPreview.Text.IndexOf(" ", iStart)
-                    If objFormParent.txtPreview.Text.IndexOf(vbCrLf, iStart) > -1 AndAlso objFormParent.txtPreview.Text.IndexOf(vbCrLf, iStart) < iEnd Then
+                    If objFormParent.txtPreview.Text.IndexOf(vbCrLf, iStart) > -1 AndAlso (iEnd = -1 OrElse objFormParent.txtPreview.Text.IndexOf(vbCrLf, iStart) < iEnd) Then
                         iEnd = objFormParent.txtPreview.Text.IndexOf(vbCrLf, iStart)
                     End If
                     If iEnd = -1 Then
@@ -52,6 +53,9 @@ Public Class spellChecker
                     objFormParent.iLengthSelect = iEnd - iStart
                     objFormParent.arrSuggestions = objChecker.GetSpellingSuggestions(word)
 
+                Else
+                    ' A correct word is passed over too, so a later word is not found inside it.
+                    iStartIndex = objFormParent.txtPreview.Text.IndexOf(word, iStartIndex) + word.Length
                 End If
             End If
             ' This blocks until the form sets iStartSelect back to -1, so the form must reset it
@@ -59,6 +63,9 @@ Public Class spellChecker
             While objFormParent.iStartSelect <> -1
                 'wait
             End While
+            ' A confirmed suggestion of another length moves the rest of the text by the difference.
+            iStartIndex += objFormParent.txtPreview.Text.Length - iTextLength
+            iTextLength = objFormParent.txtPreview.Text.Length
         Next
         objFormParent.bolSuggestionEnd = True
 

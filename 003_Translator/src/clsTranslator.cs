@@ -48,7 +48,8 @@ namespace Translator
                         string sVal = (strTextBox.Substring(iPosition, OldPosition - iPosition));
                         sTemp = sTemp + AddFormItem(sVal);
                     }
-                    iPosition = GetStartIndex(strTextBox, iPosition);//shifting it to next bookmark
+                    else OldPosition = iPosition - GetLengthOfCurrentTag() - 1; //a tag with no end stays as text from its start
+                    iPosition = GetStartIndex(strTextBox, Math.Max(OldPosition, iPosition));//shifting it to the next bookmark after this tag's end
                     OldPosition = OldPosition + 1; //we need to start Labeling with character after the end
                 }
             }

@@ -148,12 +148,12 @@ Public Class clsXmlConfiguration
             xAttrValue.Value = value
             xNode.Attributes.Append(xAttrValue)
             xDoc.Save(strPath)
-            Return False
+            Return True
         Catch ex As Exception
             value = ""
             strErrorMessage = ex.Message
         End Try
-        Return True
+        Return False
     End Function
 
     Public Function AddMultiValue(ByVal attributes As String(), ByVal values As String()) As Boolean
