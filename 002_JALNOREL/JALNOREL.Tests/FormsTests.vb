@@ -86,6 +86,7 @@ Public Class FormsTests
         Dim strOther As String = Path.Combine(Path.GetTempPath(), "jalnorel-forms.jpeg")
         ImageAPI.saveFile(MakeImage(4), strOther)
         Assert.That(WidthOf(strOther), [Is].EqualTo(4))
+        File.Delete(strOther)
     End Sub
 
     <Test>
