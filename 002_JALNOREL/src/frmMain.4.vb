@@ -134,8 +134,8 @@ Partial Public Class frmMain
             While arrSuggestions Is Nothing
 
             End While
-            ' The checker is held while the suggestion panel is open and resumed by the ignore or
-            ' confirm handlers.
+            ' The checker is held while the suggestion panel is open and resumed by the ignore, confirm
+            ' or cancel handlers.
             If Not threadSpellChecker Is Nothing Then threadSpellChecker.Suspend()
 
             panelSuggestion.Visible = True
