@@ -109,9 +109,9 @@ Public Class FormsTests
         Assert.That(logos.txtTimeLogo2.Text & New Config().getValue("TimeLogo2"), [Is].EqualTo("55"))
         ' Cancel keeps the slot's image, not the one picked before.
         Dim strLogo4 As String = strStore & "logo4.png"
-        Dim before As String = If(File.Exists(strLogo4), Convert.ToBase64String(File.ReadAllBytes(strLogo4)), "")
+        Dim before As String = ContentOf(strLogo4)
         Answering(Sub() ClickOn(logos.picThemeEdit4))
-        Assert.That(If(File.Exists(strLogo4), Convert.ToBase64String(File.ReadAllBytes(strLogo4)), ""), [Is].EqualTo(before))
+        Assert.That(ContentOf(strLogo4), [Is].EqualTo(before))
     End Sub
 
     Private Sub ChooseLanguage(ByVal strName As String)

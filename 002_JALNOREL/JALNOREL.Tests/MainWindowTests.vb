@@ -195,9 +195,9 @@ Public Class MainWindowTests
         Assert.That(frm.picBackButton.ImageLocation, [Is].EqualTo(strStore & "back.png"))
         ' Cancel after that choice changes no picture.
         For Each pair In {Tuple.Create(frm.picHelp, "help.png"), Tuple.Create(frm.picIconEdit, "JALNOREL_icon.png"), Tuple.Create(frm.picBackgroundEdit, "background.png")}
-            Dim before As String = If(File.Exists(strStore & pair.Item2), Convert.ToBase64String(File.ReadAllBytes(strStore & pair.Item2)), "")
+            Dim before As String = ContentOf(strStore & pair.Item2)
             Answering(Sub() ClickOn(pair.Item1))
-            Assert.That(If(File.Exists(strStore & pair.Item2), Convert.ToBase64String(File.ReadAllBytes(strStore & pair.Item2)), ""), [Is].EqualTo(before), pair.Item2)
+            Assert.That(ContentOf(strStore & pair.Item2), [Is].EqualTo(before), pair.Item2)
         Next
     End Sub
 

@@ -52,6 +52,11 @@ Public Module TestHelpers
         End Try
     End Sub
 
+    ''' <summary>The file's bytes as text, or "" when there is none, to compare a file before and after.</summary>
+    Public Function ContentOf(ByVal strFile As String) As String
+        Return If(File.Exists(strFile), Convert.ToBase64String(File.ReadAllBytes(strFile)), "")
+    End Function
+
     Private Sub AnswerModal(ByVal f As Form, ByVal answer As Object)
         If TypeOf answer Is DialogResult Then
             f.DialogResult = CType(answer, DialogResult)
