@@ -22,9 +22,9 @@ namespace Translator
         string strStoreFolder = "";
         string dir = "";
         int tag = 1;//by default we are treating img as the tag
-        public clsTranslator(string stroeFolder)
+        public clsTranslator(string storeFolder)
         {
-            strStoreFolder = stroeFolder;
+            strStoreFolder = storeFolder;
             
         }
 
@@ -44,8 +44,8 @@ namespace Translator
                     OldPosition = strTextBox.IndexOf(K_END_TAG, iPosition);
                     if (OldPosition > -1)
                     {
-                        //now the field contains your current FOIC
-                        string sVal = (strTextBox.Substring(iPosition, OldPosition - iPosition));
+                        //now sVal holds the content of the current tag
+                        string sVal = strTextBox.Substring(iPosition, OldPosition - iPosition);
                         sTemp = sTemp + AddFormItem(sVal);
                     }
                     else OldPosition = iPosition - GetLengthOfCurrentTag() - 1; //a tag with no end stays as text from its start
@@ -60,7 +60,7 @@ namespace Translator
 
         private string AddFormItem(string strContentTag)
         {
-            //we need to splt the tag into its axualy content
+            //we need to wrap the content in the HTML of its tag
             switch (tag)
             {
                 case K_Tags_IMAGE:
@@ -102,31 +102,31 @@ namespace Translator
         {
             int iImagePosition = input.IndexOf(K_IMAGE_TAG, iStart);
             int iBoldPosition = input.IndexOf(K_BOLD_TAG, iStart);
-            int iItaliPosition = input.IndexOf(K_ITALIC_TAG, iStart);
+            int iItalicPosition = input.IndexOf(K_ITALIC_TAG, iStart);
             int iUnderLinePosition = input.IndexOf(K_UNDERLINE_TAG, iStart);
             int iTitlePosition = input.IndexOf(K_TITLE_TAG, iStart);
            
-            if (IsSmallest(iImagePosition, iBoldPosition, iItaliPosition, iUnderLinePosition, iTitlePosition))
+            if (IsSmallest(iImagePosition, iBoldPosition, iItalicPosition, iUnderLinePosition, iTitlePosition))
             {
                 tag = K_Tags_IMAGE;
                 return iImagePosition;
             }
-            if (IsSmallest(iBoldPosition, iImagePosition, iItaliPosition, iUnderLinePosition, iTitlePosition))
+            if (IsSmallest(iBoldPosition, iImagePosition, iItalicPosition, iUnderLinePosition, iTitlePosition))
             {
                 tag = K_Tags_BOLD ;
                 return iBoldPosition;
             }
-            if (IsSmallest(iItaliPosition, iBoldPosition, iImagePosition, iUnderLinePosition, iTitlePosition))
+            if (IsSmallest(iItalicPosition, iBoldPosition, iImagePosition, iUnderLinePosition, iTitlePosition))
             {
                 tag = K_Tags_ITALIC ;
-                return iItaliPosition;
+                return iItalicPosition;
             }
-            if (IsSmallest(iUnderLinePosition, iBoldPosition, iItaliPosition, iImagePosition, iTitlePosition))
+            if (IsSmallest(iUnderLinePosition, iBoldPosition, iItalicPosition, iImagePosition, iTitlePosition))
             {
                 tag = K_Tags_UNDERLINE ;
                 return iUnderLinePosition;
             }
-            if (IsSmallest(iTitlePosition, iBoldPosition, iItaliPosition,iUnderLinePosition, iImagePosition))
+            if (IsSmallest(iTitlePosition, iBoldPosition, iItalicPosition,iUnderLinePosition, iImagePosition))
             {
                 tag = K_Tags_TITLE ;
                 return iTitlePosition;
