@@ -5,7 +5,7 @@ Imports JALNOREL
 <TestFixture>
 Public Class FormsTests
     Private frm As frmMain
-    Private strStore As String = frmMain.K_ROOT_SOTRE_PATH
+    Private strStore As String = frmMain.K_ROOT_STORE_PATH
 
     <SetUp>
     Public Sub Open()

@@ -64,7 +64,7 @@ Public Class ImportAndBuildTests
             Assert.That(frm.txtPreview.Text, [Is].EqualTo("Web" & vbCrLf & "س" & Char.ConvertFromUtf32(128512) & vbCrLf))
             Answering(Sub() ClickOn(frm.picAddPic), MakeFile("p.png", {1}))
             Assert.That(frm.txtPreview.Text, Does.Contain(ChrW(65001) & "p.png" & ChrW(65001)))
-            Assert.That(File.Exists(frmMain.K_ROOT_SOTRE_PATH & "p.png"), [Is].True)
+            Assert.That(File.Exists(frmMain.K_ROOT_STORE_PATH & "p.png"), [Is].True)
             Dim strPreview As String = Application.StartupPath & "/temp/" & frm.TreeView1.SelectedNode.FullPath & ".html"
             Assert.That(File.ReadAllText(strPreview), Does.Contain("<img src='file:///" & Path.Combine(Application.StartupPath, "temp-project", "p.png") & "'>"))
 
@@ -77,7 +77,7 @@ Public Class ImportAndBuildTests
             frm.txtItem.Text = "Song"
             Answering(Sub() ClickOn(frm.picItemAdd), MakeFile("s.mid", {1}))
             Assert.That(frm.txtPreview.Text, [Is].EqualTo(ChrW(65002) & "s.mid" & ChrW(65002)))
-            Assert.That(File.Exists(frmMain.K_ROOT_SOTRE_PATH & "s.mid"), [Is].True)
+            Assert.That(File.Exists(frmMain.K_ROOT_STORE_PATH & "s.mid"), [Is].True)
             ' Cancelling the next page's file dialog adds no file, not even the one picked before.
             frm.txtItem.Text = "Silent"
             Answering(Sub() ClickOn(frm.picItemAdd))
@@ -86,7 +86,7 @@ Public Class ImportAndBuildTests
     End Sub
 
     Private Function PageFiles() As Dictionary(Of String, String)
-        Return Directory.GetFiles(frmMain.K_ROOT_SOTRE_PATH, "*.tdb").ToDictionary(Function(f) f, Function(f) File.ReadAllText(f))
+        Return Directory.GetFiles(frmMain.K_ROOT_STORE_PATH, "*.tdb").ToDictionary(Function(f) f, Function(f) File.ReadAllText(f))
     End Function
 
     <Test>

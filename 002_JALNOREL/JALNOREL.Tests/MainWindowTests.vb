@@ -5,7 +5,7 @@ Imports JALNOREL
 <TestFixture>
 Public Class MainWindowTests
     Private frm As frmMain
-    Private strStore As String = frmMain.K_ROOT_SOTRE_PATH
+    Private strStore As String = frmMain.K_ROOT_STORE_PATH
     Private strDir As String = Path.Combine(Path.GetTempPath(), "jalnorel-main")
 
     <SetUp>

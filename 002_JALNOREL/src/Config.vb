@@ -5,7 +5,7 @@ Public Class Config
 	Dim vec As Hashtable
 	Dim K_Path As String
 	Public Sub New()
-		K_Path = frmMain.K_ROOT_SOTRE_PATH & "app.config"
+		K_Path = frmMain.K_ROOT_STORE_PATH & "app.config"
 		vec = New Hashtable
 		loadConfigs()
 	End Sub

@@ -4,7 +4,7 @@ Partial Public Class frmIcon
         showForm()
     End Sub
     Private Sub showForm()
-        picTheme1.ImageLocation = frmMain.K_ROOT_SOTRE_PATH & "JALNOREL_icon.png"
+        picTheme1.ImageLocation = frmMain.K_ROOT_STORE_PATH & "JALNOREL_icon.png"
     End Sub
     Private Sub saveTheme(ByVal themeNo As Integer)
         If OpenFileDialog1.ShowDialog() <> DialogResult.OK Then Return
@@ -14,7 +14,7 @@ Partial Public Class frmIcon
             Return
         End If
         Try
-            Call ImageAPI.saveFile(path, frmMain.K_ROOT_SOTRE_PATH & "JALNOREL_icon.png")
+            Call ImageAPI.saveFile(path, frmMain.K_ROOT_STORE_PATH & "JALNOREL_icon.png")
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try

@@ -9,10 +9,10 @@ Partial Public Class frmLogos
     ''' TextChanged, so SaveTime runs and writes the value back to the configuration.
     ''' </summary>
     Private Sub showForm()
-        picTheme1.ImageLocation = frmMain.K_ROOT_SOTRE_PATH & "logo1.png"
-        picTheme2.ImageLocation = frmMain.K_ROOT_SOTRE_PATH & "logo2.png"
-        picTheme3.ImageLocation = frmMain.K_ROOT_SOTRE_PATH & "logo3.png"
-        picTheme4.ImageLocation = frmMain.K_ROOT_SOTRE_PATH & "logo4.png"
+        picTheme1.ImageLocation = frmMain.K_ROOT_STORE_PATH & "logo1.png"
+        picTheme2.ImageLocation = frmMain.K_ROOT_STORE_PATH & "logo2.png"
+        picTheme3.ImageLocation = frmMain.K_ROOT_STORE_PATH & "logo3.png"
+        picTheme4.ImageLocation = frmMain.K_ROOT_STORE_PATH & "logo4.png"
 
         Dim config As New Config()
 
@@ -49,7 +49,7 @@ Partial Public Class frmLogos
         End If
         Try
             ' The copy is stored as logoN.png, the name showForm loads from.
-            ImageAPI.saveFile(fileName, frmMain.K_ROOT_SOTRE_PATH & "logo" & themeNo & ".png")
+            ImageAPI.saveFile(fileName, frmMain.K_ROOT_STORE_PATH & "logo" & themeNo & ".png")
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try

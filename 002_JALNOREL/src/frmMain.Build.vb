@@ -17,7 +17,7 @@ Partial Public Class frmMain
 
 
     Private Sub build_project()
-        objConfig.setValue("NumberOfPages", System.IO.Directory.GetFiles(K_ROOT_SOTRE_PATH, "*.tdb").Length)
+        objConfig.setValue("NumberOfPages", System.IO.Directory.GetFiles(K_ROOT_STORE_PATH, "*.tdb").Length)
         Try
             Try
 
@@ -70,7 +70,7 @@ Partial Public Class frmMain
                 Me.setProgress(40)
                 Me.lstResult.Items.Add("Move Content Of Folder Data To Output...")
                 ''move content of folder data to output folder
-                For Each st As String In System.IO.Directory.GetFiles(K_ROOT_SOTRE_PATH)
+                For Each st As String In System.IO.Directory.GetFiles(K_ROOT_STORE_PATH)
                     Dim info As New IO.FileInfo(st)
                     Me.lstResult.Items.Add("Move '" & st & "' to '" & System.Windows.Forms.Application.StartupPath & "\Output\" & info.Name & "'..")
                     System.IO.File.Copy(st, System.Windows.Forms.Application.StartupPath & "\Output\" & info.Name)
@@ -78,9 +78,9 @@ Partial Public Class frmMain
 
                 Me.setProgress(50)
                 Me.lstResult.Items.Add("Generator charecters...")
-                generateCharacters(getContentOfFile(K_ROOT_SOTRE_PATH & "menu.dat"))
+                generateCharacters(getContentOfFile(K_ROOT_STORE_PATH & "menu.dat"))
 
-                For Each strContentFile As String In System.IO.Directory.GetFiles(K_ROOT_SOTRE_PATH, "*.tdb")
+                For Each strContentFile As String In System.IO.Directory.GetFiles(K_ROOT_STORE_PATH, "*.tdb")
                     If generateCharacters(getContentOfFile(strContentFile)) = False Then
                         Exit Sub
                     End If
@@ -314,7 +314,7 @@ Partial Public Class frmMain
         Dim intColl As Integer = 0
         For intColl = 0 To _coll.Count - 1
 
-            input = input.Replace(_coll(intColl).Groups(0).Value, "<img src='file:///" & K_ROOT_SOTRE_PATH & _coll(intColl).Groups(1).Value & "'>")
+            input = input.Replace(_coll(intColl).Groups(0).Value, "<img src='file:///" & K_ROOT_STORE_PATH & _coll(intColl).Groups(1).Value & "'>")
         Next
 
         objReg = New System.Text.RegularExpressions.Regex(ChrW(&HFDEA) & "([\w|\.|\-]*)" & ChrW(&HFDEA), RegexOptions.IgnoreCase)
@@ -342,7 +342,7 @@ Partial Public Class frmMain
         If Me.TreeView1 Is Nothing Then
             Exit Sub
         End If
-        Dim objTranslator As New Translator.clsTranslator(K_ROOT_SOTRE_PATH)
+        Dim objTranslator As New Translator.clsTranslator(K_ROOT_STORE_PATH)
         Dim stHtml As String = objTranslator.translate(Me.txtPreview.Text.Replace(Chr(13) & Chr(10), "<BR>"))
         stHtml = translateImages(stHtml)
         Dim strDirectionTd As String = ""

@@ -244,7 +244,7 @@ Partial Public Class frmMain
         Dim objFileInfo As New FileInfo(OpenFileDialog1.FileName)
         ' Files are stored by name only, so a file with the same name from another folder
         ' overwrites the earlier copy.
-        File.Copy(OpenFileDialog1.FileName, K_ROOT_SOTRE_PATH & objFileInfo.Name, True)
+        File.Copy(OpenFileDialog1.FileName, K_ROOT_STORE_PATH & objFileInfo.Name, True)
 
         ' Audio and video replace the whole item text with the file name between marker
         ' characters; images are inserted at the caret instead.
@@ -259,7 +259,7 @@ Partial Public Class frmMain
         If OpenFileDialog1.FileName = "" Then Exit Sub
 
         Dim objFileInfo As New FileInfo(OpenFileDialog1.FileName)
-        File.Copy(OpenFileDialog1.FileName, K_ROOT_SOTRE_PATH & objFileInfo.Name, True)
+        File.Copy(OpenFileDialog1.FileName, K_ROOT_STORE_PATH & objFileInfo.Name, True)
 
         txtPreview.Text = ChrW(65003) & objFileInfo.Name & ChrW(65003)
 
@@ -395,7 +395,7 @@ Partial Public Class frmMain
         If OpenFileDialog1.FileName = "" Then Exit Sub
 
         Dim objFileInfo As New FileInfo(OpenFileDialog1.FileName)
-        File.Copy(OpenFileDialog1.FileName, K_ROOT_SOTRE_PATH & objFileInfo.Name, True)
+        File.Copy(OpenFileDialog1.FileName, K_ROOT_STORE_PATH & objFileInfo.Name, True)
 
         ' Marker characters 65001, 65002, 65003 and 65006 lie in the Unicode noncharacter range,
         ' so ordinary text never contains them.
@@ -437,14 +437,14 @@ Partial Public Class frmMain
 
             ' Only top-level files are deleted; clearing the store before copying keeps items of
             ' the previous project from surviving.
-            Dim arrFiles() As String = Directory.GetFiles(K_ROOT_SOTRE_PATH)
+            Dim arrFiles() As String = Directory.GetFiles(K_ROOT_STORE_PATH)
             Dim strFile As String
             Dim i As Integer
             For i = 0 To arrFiles.Length - 1
                 strFile = arrFiles(i)
                 File.Delete(strFile)
             Next
-            copyFolders(project_path, K_ROOT_SOTRE_PATH)
+            copyFolders(project_path, K_ROOT_STORE_PATH)
             loadProject()
             switchView(False)
         End If
@@ -512,7 +512,7 @@ Partial Public Class frmMain
             File.Delete(strFile)
         Next
 
-        copyFolders(K_ROOT_SOTRE_PATH, project_path)
+        copyFolders(K_ROOT_STORE_PATH, project_path)
         'Save project name
         Dim objStreamWriter As New StreamWriter(project_path & "/project.jalnorel", False)
         ' project.jalnorel holds only the application name.
@@ -533,13 +533,13 @@ Partial Public Class frmMain
     End Sub
     Private Sub TreeView1_AfterLabelEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.NodeLabelEditEventArgs) Handles TreeView1.AfterLabelEdit
         Try
-            Dim strNodeInfoFilePath As String = K_ROOT_SOTRE_PATH & getSelectedIndex(NodePart.FileName) & file_exe
+            Dim strNodeInfoFilePath As String = K_ROOT_STORE_PATH & getSelectedIndex(NodePart.FileName) & file_exe
             If File.Exists(strNodeInfoFilePath) AndAlso e.Label IsNot Nothing Then
                 Dim strSelectedIndex = getSelectedIndex(NodePart.FileName)
                 ' The kept prefix runs to one character past the last "-", e.g. "5-xOld" keeps
                 ' "5-x" and becomes "5-xNew".
                 strSelectedIndex = strSelectedIndex.Substring(0, strSelectedIndex.LastIndexOf("-") + 2) & e.Label
-                File.Move(strNodeInfoFilePath, K_ROOT_SOTRE_PATH & strSelectedIndex & file_exe)
+                File.Move(strNodeInfoFilePath, K_ROOT_STORE_PATH & strSelectedIndex & file_exe)
             End If
         Catch ex As System.Exception
 
@@ -623,7 +623,7 @@ Partial Public Class frmMain
             objFilePath = OpenFileDialog_Gallery.FileNames(j)
             objFile = New FileInfo(objFilePath)
 
-            File.Copy(objFilePath, K_ROOT_SOTRE_PATH & "g_" & getSelectedIndex(NodePart.FileName) & "_" & j + 1 & ".g", True)
+            File.Copy(objFilePath, K_ROOT_STORE_PATH & "g_" & getSelectedIndex(NodePart.FileName) & "_" & j + 1 & ".g", True)
 
 
             strGalleryText &= getSelectedIndex(NodePart.FileName) & "_" & j + 1 & "*" & objFile.Name & "|"
@@ -652,7 +652,7 @@ Partial Public Class frmMain
             Dim objFile As New FileInfo(objFilePath)
             ' Items.Add inside the loop raises the count, so new images continue the numbering,
             ' e.g. three existing images make the next ones 4, 5 and so on.
-            File.Copy(objFilePath, K_ROOT_SOTRE_PATH & "g_" & getSelectedIndex(NodePart.FileName) & "_" & lstGallery.Items.Count + 1 & ".g", True)
+            File.Copy(objFilePath, K_ROOT_STORE_PATH & "g_" & getSelectedIndex(NodePart.FileName) & "_" & lstGallery.Items.Count + 1 & ".g", True)
 
 
             strGalleryText &= getSelectedIndex(NodePart.FileName) & "_" & lstGallery.Items.Count + 1 & "*" & objFile.Name & "|"
@@ -698,7 +698,7 @@ Partial Public Class frmMain
             If Not picGalleryPreview.Image Is Nothing Then picGalleryPreview.Image.Dispose() : picGalleryPreview.Image = Nothing
             ' SelectedIndex + 1 matches the 1-based file numbering used when the images were
             ' copied.
-            Dim strFilePath As String = K_ROOT_SOTRE_PATH & "g_" & getSelectedIndex(NodePart.FileName) & "_" & lstGallery.SelectedIndex + 1 & ".g"
+            Dim strFilePath As String = K_ROOT_STORE_PATH & "g_" & getSelectedIndex(NodePart.FileName) & "_" & lstGallery.SelectedIndex + 1 & ".g"
             If File.Exists(strFilePath) Then picGalleryPreview.Image = Drawing.Image.FromFile(strFilePath)
 
         Catch ex As System.Exception

@@ -42,18 +42,18 @@ Partial Public Class frmMain
 
         ' The store folder is wiped and refilled from the default template. A failed delete is
         ' ignored, and the copy overwrites what is left.
-        If Directory.Exists(K_ROOT_SOTRE_PATH) Then
+        If Directory.Exists(K_ROOT_STORE_PATH) Then
             Try
-                Directory.Delete(K_ROOT_SOTRE_PATH, True)
+                Directory.Delete(K_ROOT_STORE_PATH, True)
             Catch ex As Exception
 
             End Try
 
         End If
-        Directory.CreateDirectory(K_ROOT_SOTRE_PATH)
+        Directory.CreateDirectory(K_ROOT_STORE_PATH)
 
         Try
-            copyFolders(Application.StartupPath + "/default/", K_ROOT_SOTRE_PATH)
+            copyFolders(Application.StartupPath + "/default/", K_ROOT_STORE_PATH)
         Catch ex As Exception
 
         End Try
@@ -132,7 +132,7 @@ Partial Public Class frmMain
     Private Sub picItemDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles picItemDelete.Click
         If MessageBox.Show("مطمین هستید که میخواهید همه محتوای این آیتم را پاک کنید؟", "Clear Content", MessageBoxButtons.OKCancel, MessageBoxIcon.Question) = Windows.Forms.DialogResult.OK Then
             If Not TreeView1.SelectedNode Is Nothing And getSelectedIndex(NodePart.NodeName).IndexOf(" - ") > -1 Then
-                Dim strFile As String = K_ROOT_SOTRE_PATH & TreeView1.SelectedNode.FullPath & file_exe
+                Dim strFile As String = K_ROOT_STORE_PATH & TreeView1.SelectedNode.FullPath & file_exe
                 TreeView1.SelectedNode.Remove()
                 If System.IO.File.Exists(strFile) Then
                     System.IO.File.Delete(strFile)
@@ -183,21 +183,21 @@ Partial Public Class frmMain
         Dim objTreeAPI As New TreeAPI
         Dim objFileAPI As New FileAPI.clsFileAPI
         Dim treeToString As String = objTreeAPI.ConvertTreeToString(TreeView1.Nodes)
-        objFileAPI.SaveFileContent(K_ROOT_SOTRE_PATH & "menu.dat", treeToString, False, True)
+        objFileAPI.SaveFileContent(K_ROOT_STORE_PATH & "menu.dat", treeToString, False, True)
     End Sub
 
     Private Sub loadProject()
         On Error Resume Next
         Dim objTreeAPI As New TreeAPI
         Dim objFileAPI As New FileAPI.clsFileAPI
-        Dim treeText As String = objFileAPI.GetFileContent(K_ROOT_SOTRE_PATH & "menu.dat", "", True).ToString
+        Dim treeText As String = objFileAPI.GetFileContent(K_ROOT_STORE_PATH & "menu.dat", "", True).ToString
         TreeView1.Nodes.Clear()
         ' An empty or missing menu.dat leaves the tree empty.
         If treeText <> "" Then
             objTreeAPI.ConvertTextToTree(treeText, TreeView1.Nodes, 0, 1)
         End If
 
-        txtApplicationName.Text = getContentOfFile(K_ROOT_SOTRE_PATH & "project.jalnorel")
+        txtApplicationName.Text = getContentOfFile(K_ROOT_STORE_PATH & "project.jalnorel")
         objConfig = New Config
         loadKeys()
         loadIconAndBackground()
@@ -281,15 +281,15 @@ Partial Public Class frmMain
             ' becomes "Index\B\x".
             If strNode.StartsWith(firstNode.FullPath) Then
                 tempString = secondNode.FullPath & strNode.Remove(0, firstNode.FullPath.Length)
-                If File.Exists(K_ROOT_SOTRE_PATH & strNode & file_exe) Then File.Move(K_ROOT_SOTRE_PATH & strNode & file_exe, K_ROOT_SOTRE_PATH & tempString & file_exe & "~")
+                If File.Exists(K_ROOT_STORE_PATH & strNode & file_exe) Then File.Move(K_ROOT_STORE_PATH & strNode & file_exe, K_ROOT_STORE_PATH & tempString & file_exe & "~")
             ElseIf strNode.StartsWith(secondNode.FullPath) Then
                 tempString = firstNode.FullPath & strNode.Remove(0, secondNode.FullPath.Length)
-                If File.Exists(K_ROOT_SOTRE_PATH & strNode & file_exe) Then File.Move(K_ROOT_SOTRE_PATH & strNode & file_exe, K_ROOT_SOTRE_PATH & tempString & file_exe & "~")
+                If File.Exists(K_ROOT_STORE_PATH & strNode & file_exe) Then File.Move(K_ROOT_STORE_PATH & strNode & file_exe, K_ROOT_STORE_PATH & tempString & file_exe & "~")
             End If
             output &= tempString & vbCrLf
 
         Next
-        For Each strFile As String In Directory.GetFiles(K_ROOT_SOTRE_PATH, "*" & file_exe & "~")
+        For Each strFile As String In Directory.GetFiles(K_ROOT_STORE_PATH, "*" & file_exe & "~")
             File.Move(strFile, strFile.TrimEnd("~"c))
         Next
 
@@ -314,7 +314,7 @@ Partial Public Class frmMain
     Private Sub SaveMenu()
         Dim objFileAPI As New FileAPI.clsFileAPI
         Dim objTreeAPI As New TreeAPI
-        Dim strOld As String = objFileAPI.GetFileContent(K_ROOT_SOTRE_PATH & "tree.xml", "", True).ToString
+        Dim strOld As String = objFileAPI.GetFileContent(K_ROOT_STORE_PATH & "tree.xml", "", True).ToString
         Dim treeString As String = objTreeAPI.ConvertTreeToString(TreeView1.Nodes)
 
         Dim output As String = ""
@@ -322,7 +322,7 @@ Partial Public Class frmMain
         For Each strNode As String In arr
             output &= strNode
         Next
-        objFileAPI.SaveFileContent(K_ROOT_SOTRE_PATH & "menu.dat", output, False, True)
+        objFileAPI.SaveFileContent(K_ROOT_STORE_PATH & "menu.dat", output, False, True)
     End Sub
 
     Private Sub SaveSelectedNode()
@@ -331,7 +331,7 @@ Partial Public Class frmMain
         ' Content files hold U+FDED, then the three-letter direction, then the page text. For
         ' example, U+FDED + "rtl" + "Hello" is stored, and getSelectedNode strips the first 4
         ' characters when reading it back.
-        objFileAPI.SaveFileContent(K_ROOT_SOTRE_PATH & strIndex & file_exe, ChrW(&HFDED) & strDirection & txtPreview.Text, False, True)
+        objFileAPI.SaveFileContent(K_ROOT_STORE_PATH & strIndex & file_exe, ChrW(&HFDED) & strDirection & txtPreview.Text, False, True)
     End Sub
 
     Private Function getSelectedIndex(ByVal enmNodePart As NodePart) As String
@@ -404,7 +404,7 @@ Partial Public Class frmMain
         Dim strIndex As String
         Dim objFile As New FileAPI.clsFileAPI
         strIndex = getSelectedIndex(NodePart.FileName)
-        txtPreview.Text = objFile.GetFileContent(K_ROOT_SOTRE_PATH & strIndex & file_exe, "", True).ToString
+        txtPreview.Text = objFile.GetFileContent(K_ROOT_STORE_PATH & strIndex & file_exe, "", True).ToString
 
         ' A U+FDED character anywhere in the content marks a gallery page and shows the gallery
         ' list and its add/delete buttons.
@@ -483,7 +483,7 @@ Partial Public Class frmMain
     Private Sub renameContentFiles()
         On Error Resume Next
         hashFileName = New Hashtable
-        For Each str As String In Directory.GetFiles(K_ROOT_SOTRE_PATH, "*.tdb")
+        For Each str As String In Directory.GetFiles(K_ROOT_STORE_PATH, "*.tdb")
 
             Dim contentFile As New FileInfo(str)
             Dim strIndex As String = contentFile.Name.Substring(0, contentFile.Name.LastIndexOf(file_exe))
@@ -491,9 +491,9 @@ Partial Public Class frmMain
             Dim intIndex As Integer = getSelectedNodeIndex(TreeView1.Nodes, strIndex)
 
             hashFileName.Add("Index_" & intIndex, strIndex)
-            File.Move(K_ROOT_SOTRE_PATH & strIndex & file_exe, K_ROOT_SOTRE_PATH & intIndex & file_exe)
+            File.Move(K_ROOT_STORE_PATH & strIndex & file_exe, K_ROOT_STORE_PATH & intIndex & file_exe)
 
-            For Each strImageFile As String In Directory.GetFiles(K_ROOT_SOTRE_PATH, "g_" & strIndex & "_*.g")
+            For Each strImageFile As String In Directory.GetFiles(K_ROOT_STORE_PATH, "g_" & strIndex & "_*.g")
                 Dim objImageFile As New FileInfo(strImageFile)
                 File.Move(objImageFile.FullName, Regex.Replace(objImageFile.FullName, "g_(.)*_(\d*)\.g", "g_" & intIndex & "_$2.g"))
             Next
@@ -510,19 +510,19 @@ Partial Public Class frmMain
     Private Sub rollbackRenameContentFiles()
         On Error Resume Next
 
-        For Each str As String In Directory.GetFiles(K_ROOT_SOTRE_PATH, "*.tdb")
+        For Each str As String In Directory.GetFiles(K_ROOT_STORE_PATH, "*.tdb")
             Dim contentFile As New FileInfo(str)
             Dim strIndex As String = contentFile.Name.Substring(0, contentFile.Name.LastIndexOf(file_exe))
             If Not hashFileName.ContainsKey("Index_" & strIndex) Then Continue For ' not renamed, or already restored
-            Dim strNewFileName As String = K_ROOT_SOTRE_PATH & hashFileName("Index_" & strIndex) & file_exe
+            Dim strNewFileName As String = K_ROOT_STORE_PATH & hashFileName("Index_" & strIndex) & file_exe
             ' File.Move fails when the target exists, so any file already at the old name is
             ' removed first.
             If File.Exists(strNewFileName) Then
                 File.Delete(strNewFileName)
             End If
-            File.Move(K_ROOT_SOTRE_PATH & strIndex & file_exe, strNewFileName)
+            File.Move(K_ROOT_STORE_PATH & strIndex & file_exe, strNewFileName)
 
-            For Each strImageFile As String In Directory.GetFiles(K_ROOT_SOTRE_PATH, "g_" & strIndex & "_*.g")
+            For Each strImageFile As String In Directory.GetFiles(K_ROOT_STORE_PATH, "g_" & strIndex & "_*.g")
                 Dim objImageFile As New FileInfo(strImageFile)
                 File.Move(objImageFile.FullName, Regex.Replace(objImageFile.FullName, "g_\d*_(\d*)\.g", "g_" & hashFileName("Index_" & strIndex) & "_$1.g"))
             Next

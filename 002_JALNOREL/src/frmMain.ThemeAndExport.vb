@@ -52,8 +52,8 @@ Partial Public Class frmMain
         ' would not match.
         txtPreview.Text = Regex.Replace(txtPreview.Text, strItemName & "\*[\^\&\$\#\;\'\s\d\%\w\-\.\(\)]*\|", "")
 
-        If File.Exists(K_ROOT_SOTRE_PATH & "g_" & strItemName & ".g") Then
-            File.Delete(K_ROOT_SOTRE_PATH & "g_" & strItemName & ".g")
+        If File.Exists(K_ROOT_STORE_PATH & "g_" & strItemName & ".g") Then
+            File.Delete(K_ROOT_STORE_PATH & "g_" & strItemName & ".g")
         End If
 
         Dim strNewFile, strOldFile As String
@@ -61,8 +61,8 @@ Partial Public Class frmMain
         ' g_x_2, then g_x_4 becomes g_x_3. The ascending order frees each target before it is
         ' needed.
         For i As Integer = lstGallery.SelectedIndex + 2 To lstGallery.Items.Count
-            strOldFile = K_ROOT_SOTRE_PATH & "g_" & getSelectedIndex(NodePart.FileName) & "_" & i & ".g"
-            strNewFile = K_ROOT_SOTRE_PATH & "g_" & getSelectedIndex(NodePart.FileName) & "_" & (i - 1) & ".g"
+            strOldFile = K_ROOT_STORE_PATH & "g_" & getSelectedIndex(NodePart.FileName) & "_" & i & ".g"
+            strNewFile = K_ROOT_STORE_PATH & "g_" & getSelectedIndex(NodePart.FileName) & "_" & (i - 1) & ".g"
             If Not File.Exists(strNewFile) Then
                 File.Move(strOldFile, strNewFile)
             End If
@@ -82,7 +82,7 @@ Partial Public Class frmMain
         For j As Integer = 0 To lstGallery.Items.Count - 1
             If Not j = lstGallery.SelectedIndex Then
                 strName = getSelectedIndex(NodePart.FileName) & "_" & iCounter
-                If File.Exists(K_ROOT_SOTRE_PATH & "g_" & strName & ".g") Then
+                If File.Exists(K_ROOT_STORE_PATH & "g_" & strName & ".g") Then
                     strTitle = lstGallery.Items(j)
                     strNewText &= strName & "*" & lstGallery.Items(j) & "|"
                     iCounter += 1
@@ -215,7 +215,7 @@ Partial Public Class frmMain
         End If
 
         Try
-            ImageAPI.saveFile(strPath, K_ROOT_SOTRE_PATH & picName)
+            ImageAPI.saveFile(strPath, K_ROOT_STORE_PATH & picName)
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try
@@ -232,7 +232,7 @@ Partial Public Class frmMain
         If strPath = "" Then Exit Sub
 
         Try
-            ImageAPI.saveFile(strPath, K_ROOT_SOTRE_PATH & "JALNOREL_icon.png")
+            ImageAPI.saveFile(strPath, K_ROOT_STORE_PATH & "JALNOREL_icon.png")
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try
@@ -243,8 +243,8 @@ Partial Public Class frmMain
 
     Private Sub loadIconAndBackground()
 
-        picIconPreview.ImageLocation = K_ROOT_SOTRE_PATH & "JALNOREL_icon.png"
-        picBackgroundPreview.ImageLocation = K_ROOT_SOTRE_PATH & "background.png"
+        picIconPreview.ImageLocation = K_ROOT_STORE_PATH & "JALNOREL_icon.png"
+        picBackgroundPreview.ImageLocation = K_ROOT_STORE_PATH & "background.png"
         picBackButton.ImageLocation = getPathFirstDefaultThenCustom("back.png")
         picHelp.ImageLocation = getPathFirstDefaultThenCustom("help.png")
         picFind.ImageLocation = getPathFirstDefaultThenCustom("find.png")
@@ -266,8 +266,8 @@ Partial Public Class frmMain
     ''' startup path is used.
     ''' </summary>
     Private Function getPathFirstDefaultThenCustom(ByVal picName As String) As String
-        If (File.Exists(K_ROOT_SOTRE_PATH & picName)) Then
-            Return K_ROOT_SOTRE_PATH & picName
+        If (File.Exists(K_ROOT_STORE_PATH & picName)) Then
+            Return K_ROOT_STORE_PATH & picName
         Else
             Return Application.StartupPath & "\Package\" & picName
         End If
@@ -280,7 +280,7 @@ Partial Public Class frmMain
         If strPath = "" Then Exit Sub
 
         Try
-            ImageAPI.saveFile(strPath, K_ROOT_SOTRE_PATH & "background.png")
+            ImageAPI.saveFile(strPath, K_ROOT_STORE_PATH & "background.png")
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try
@@ -541,7 +541,7 @@ Partial Public Class frmMain
     ''' takes the place of a body.
     ''' </summary>
     Private Sub save_html_file(ByVal fileName As String, ByVal content As String, Optional ByVal hasBody As Boolean = True)
-        Dim tw As New StreamWriter(K_ROOT_SOTRE_PATH & fileName, False, System.Text.Encoding.UTF8)
+        Dim tw As New StreamWriter(K_ROOT_STORE_PATH & fileName, False, System.Text.Encoding.UTF8)
 
         If (hasBody) Then
             tw.Write("<html><head><title>JALNOREL Print Preview</title></head>" & "<body>" & content & "</body></html>")
@@ -587,7 +587,7 @@ Partial Public Class frmMain
 
             ' target='main' must match the frame name given in index.htm.
             html &= String.Format("<a href='{0}.html' target='main'>{1}</a><BR>", convert_name_to_file_name(t), t)
-            save_html_file(convert_name_to_file_name(t) & ".html", convert_file_to_html(getContentOfFile(K_ROOT_SOTRE_PATH & t & file_exe)))
+            save_html_file(convert_name_to_file_name(t) & ".html", convert_file_to_html(getContentOfFile(K_ROOT_STORE_PATH & t & file_exe)))
         Next
 
         index_file = "menu.htm"
@@ -600,7 +600,7 @@ Partial Public Class frmMain
 
         Dim startInfo As New ProcessStartInfo
         startInfo.UseShellExecute = True
-        startInfo.FileName = K_ROOT_SOTRE_PATH & index_file
+        startInfo.FileName = K_ROOT_STORE_PATH & index_file
 
 
         Process.Start(startInfo)
@@ -612,7 +612,7 @@ Partial Public Class frmMain
     ''' characters and any leading direction tag, then wraps the result in a one-cell table.
     ''' </summary>
     Private Function convert_file_to_html(ByVal content As String) As String
-        Dim oTrans As New Translator.clsTranslator(K_ROOT_SOTRE_PATH)
+        Dim oTrans As New Translator.clsTranslator(K_ROOT_STORE_PATH)
         ' Line breaks become <BR> before translation, so the translator sees the HTML breaks.
         content = oTrans.translate(content.Replace(vbCrLf, "<BR>"))
 

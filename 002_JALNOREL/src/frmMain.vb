@@ -168,7 +168,7 @@ Partial Public Class frmMain
 
 #Region "Suggestion"
     ''---Root folder for store items
-    Public Shared K_ROOT_SOTRE_PATH As String = Application.StartupPath & "/temp-project/"
+    Public Shared K_ROOT_STORE_PATH As String = Application.StartupPath & "/temp-project/"
     ''' <summary>
     ''' Not created here, so it stays Nothing until assigned. Calling a member on it before then
     ''' throws NullReferenceException.
