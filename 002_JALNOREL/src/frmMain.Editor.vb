@@ -533,13 +533,13 @@ Partial Public Class frmMain
     End Sub
     Private Sub TreeView1_AfterLabelEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.NodeLabelEditEventArgs) Handles TreeView1.AfterLabelEdit
         Try
-            Dim strNodeInfoFilePath As String = K_ROOT_STORE_PATH & getSelectedIndex(NodePart.FileName) & file_exe
+            Dim strNodeInfoFilePath As String = K_ROOT_STORE_PATH & getSelectedIndex(NodePart.FileName) & file_ext
             If File.Exists(strNodeInfoFilePath) AndAlso e.Label IsNot Nothing Then
                 Dim strSelectedIndex = getSelectedIndex(NodePart.FileName)
                 ' The kept prefix runs to one character past the last "-", e.g. "5-xOld" keeps
                 ' "5-x" and becomes "5-xNew".
                 strSelectedIndex = strSelectedIndex.Substring(0, strSelectedIndex.LastIndexOf("-") + 2) & e.Label
-                File.Move(strNodeInfoFilePath, K_ROOT_STORE_PATH & strSelectedIndex & file_exe)
+                File.Move(strNodeInfoFilePath, K_ROOT_STORE_PATH & strSelectedIndex & file_ext)
             End If
         Catch ex As System.Exception
 

@@ -132,7 +132,7 @@ Partial Public Class frmMain
     Private Sub picItemDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles picItemDelete.Click
         If MessageBox.Show("مطمین هستید که میخواهید همه محتوای این آیتم را پاک کنید؟", "Clear Content", MessageBoxButtons.OKCancel, MessageBoxIcon.Question) = Windows.Forms.DialogResult.OK Then
             If Not TreeView1.SelectedNode Is Nothing And getSelectedIndex(NodePart.NodeName).IndexOf(" - ") > -1 Then
-                Dim strFile As String = K_ROOT_STORE_PATH & TreeView1.SelectedNode.FullPath & file_exe
+                Dim strFile As String = K_ROOT_STORE_PATH & TreeView1.SelectedNode.FullPath & file_ext
                 TreeView1.SelectedNode.Remove()
                 If System.IO.File.Exists(strFile) Then
                     System.IO.File.Delete(strFile)
@@ -281,15 +281,15 @@ Partial Public Class frmMain
             ' becomes "Index\B\x".
             If strNode.StartsWith(firstNode.FullPath) Then
                 tempString = secondNode.FullPath & strNode.Remove(0, firstNode.FullPath.Length)
-                If File.Exists(K_ROOT_STORE_PATH & strNode & file_exe) Then File.Move(K_ROOT_STORE_PATH & strNode & file_exe, K_ROOT_STORE_PATH & tempString & file_exe & "~")
+                If File.Exists(K_ROOT_STORE_PATH & strNode & file_ext) Then File.Move(K_ROOT_STORE_PATH & strNode & file_ext, K_ROOT_STORE_PATH & tempString & file_ext & "~")
             ElseIf strNode.StartsWith(secondNode.FullPath) Then
                 tempString = firstNode.FullPath & strNode.Remove(0, secondNode.FullPath.Length)
-                If File.Exists(K_ROOT_STORE_PATH & strNode & file_exe) Then File.Move(K_ROOT_STORE_PATH & strNode & file_exe, K_ROOT_STORE_PATH & tempString & file_exe & "~")
+                If File.Exists(K_ROOT_STORE_PATH & strNode & file_ext) Then File.Move(K_ROOT_STORE_PATH & strNode & file_ext, K_ROOT_STORE_PATH & tempString & file_ext & "~")
             End If
             output &= tempString & vbCrLf
 
         Next
-        For Each strFile As String In Directory.GetFiles(K_ROOT_STORE_PATH, "*" & file_exe & "~")
+        For Each strFile As String In Directory.GetFiles(K_ROOT_STORE_PATH, "*" & file_ext & "~")
             File.Move(strFile, strFile.TrimEnd("~"c))
         Next
 
@@ -331,7 +331,7 @@ Partial Public Class frmMain
         ' Content files hold U+FDED, then the three-letter direction, then the page text. For
         ' example, U+FDED + "rtl" + "Hello" is stored, and getSelectedNode strips the first 4
         ' characters when reading it back.
-        objFileAPI.SaveFileContent(K_ROOT_STORE_PATH & strIndex & file_exe, ChrW(&HFDED) & strDirection & txtPreview.Text, False, True)
+        objFileAPI.SaveFileContent(K_ROOT_STORE_PATH & strIndex & file_ext, ChrW(&HFDED) & strDirection & txtPreview.Text, False, True)
     End Sub
 
     Private Function getSelectedIndex(ByVal enmNodePart As NodePart) As String
@@ -404,7 +404,7 @@ Partial Public Class frmMain
         Dim strIndex As String
         Dim objFile As New FileAPI.clsFileAPI
         strIndex = getSelectedIndex(NodePart.FileName)
-        txtPreview.Text = objFile.GetFileContent(K_ROOT_STORE_PATH & strIndex & file_exe, "", True).ToString
+        txtPreview.Text = objFile.GetFileContent(K_ROOT_STORE_PATH & strIndex & file_ext, "", True).ToString
 
         ' A U+FDED character anywhere in the content marks a gallery page and shows the gallery
         ' list and its add/delete buttons.
@@ -486,12 +486,12 @@ Partial Public Class frmMain
         For Each str As String In Directory.GetFiles(K_ROOT_STORE_PATH, "*.tdb")
 
             Dim contentFile As New FileInfo(str)
-            Dim strIndex As String = contentFile.Name.Substring(0, contentFile.Name.LastIndexOf(file_exe))
+            Dim strIndex As String = contentFile.Name.Substring(0, contentFile.Name.LastIndexOf(file_ext))
             ' A file whose name matches no node gets index 0.
             Dim intIndex As Integer = getSelectedNodeIndex(TreeView1.Nodes, strIndex)
 
             hashFileName.Add("Index_" & intIndex, strIndex)
-            File.Move(K_ROOT_STORE_PATH & strIndex & file_exe, K_ROOT_STORE_PATH & intIndex & file_exe)
+            File.Move(K_ROOT_STORE_PATH & strIndex & file_ext, K_ROOT_STORE_PATH & intIndex & file_ext)
 
             For Each strImageFile As String In Directory.GetFiles(K_ROOT_STORE_PATH, "g_" & strIndex & "_*.g")
                 Dim objImageFile As New FileInfo(strImageFile)
@@ -512,15 +512,15 @@ Partial Public Class frmMain
 
         For Each str As String In Directory.GetFiles(K_ROOT_STORE_PATH, "*.tdb")
             Dim contentFile As New FileInfo(str)
-            Dim strIndex As String = contentFile.Name.Substring(0, contentFile.Name.LastIndexOf(file_exe))
+            Dim strIndex As String = contentFile.Name.Substring(0, contentFile.Name.LastIndexOf(file_ext))
             If Not hashFileName.ContainsKey("Index_" & strIndex) Then Continue For ' not renamed, or already restored
-            Dim strNewFileName As String = K_ROOT_STORE_PATH & hashFileName("Index_" & strIndex) & file_exe
+            Dim strNewFileName As String = K_ROOT_STORE_PATH & hashFileName("Index_" & strIndex) & file_ext
             ' File.Move fails when the target exists, so any file already at the old name is
             ' removed first.
             If File.Exists(strNewFileName) Then
                 File.Delete(strNewFileName)
             End If
-            File.Move(K_ROOT_STORE_PATH & strIndex & file_exe, strNewFileName)
+            File.Move(K_ROOT_STORE_PATH & strIndex & file_ext, strNewFileName)
 
             For Each strImageFile As String In Directory.GetFiles(K_ROOT_STORE_PATH, "g_" & strIndex & "_*.g")
                 Dim objImageFile As New FileInfo(strImageFile)

@@ -587,7 +587,7 @@ Partial Public Class frmMain
 
             ' target='main' must match the frame name given in index.htm.
             html &= String.Format("<a href='{0}.html' target='main'>{1}</a><BR>", convert_name_to_file_name(t), t)
-            save_html_file(convert_name_to_file_name(t) & ".html", convert_file_to_html(getContentOfFile(K_ROOT_STORE_PATH & t & file_exe)))
+            save_html_file(convert_name_to_file_name(t) & ".html", convert_file_to_html(getContentOfFile(K_ROOT_STORE_PATH & t & file_ext)))
         Next
 
         index_file = "menu.htm"

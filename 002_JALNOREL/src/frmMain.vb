@@ -94,7 +94,7 @@ Partial Public Class frmMain
 
 #Region "Global Vars"
     '-----Moltaghat shode
-    Public Const file_exe As String = ".tdb"
+    Public Const file_ext As String = ".tdb"
 
     ''---Object Of "Config"
     Private objConfig As New Config
