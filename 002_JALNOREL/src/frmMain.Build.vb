@@ -308,7 +308,7 @@ Partial Public Class frmMain
     End Sub
 
     Private Function translateImages(ByVal input As String) As String
-        Dim objReg As New System.Text.RegularExpressions.Regex(ChrW(&HFDE9) & "([\w|\.|\-]*)" & ChrW(&HFDE9), RegexOptions.IgnoreCase)
+        Dim objReg As New System.Text.RegularExpressions.Regex(K_IMAGE_CHAR_SEP & "([\w|\.|\-]*)" & K_IMAGE_CHAR_SEP, RegexOptions.IgnoreCase)
         Dim _coll As MatchCollection = objReg.Matches(input)
 
         Dim intColl As Integer = 0
@@ -317,7 +317,7 @@ Partial Public Class frmMain
             input = input.Replace(_coll(intColl).Groups(0).Value, "<img src='file:///" & K_ROOT_STORE_PATH & _coll(intColl).Groups(1).Value & "'>")
         Next
 
-        objReg = New System.Text.RegularExpressions.Regex(ChrW(&HFDEA) & "([\w|\.|\-]*)" & ChrW(&HFDEA), RegexOptions.IgnoreCase)
+        objReg = New System.Text.RegularExpressions.Regex(K_MUSIC_CHAR_SEP & "([\w|\.|\-]*)" & K_MUSIC_CHAR_SEP, RegexOptions.IgnoreCase)
         _coll = objReg.Matches(input)
 
         intColl = 0
@@ -326,7 +326,7 @@ Partial Public Class frmMain
             input = input.Replace(_coll(intColl).Groups(0).Value, "<BR><BR><div align='center'><img src='file:///" & System.Windows.Forms.Application.StartupPath & "/music.png'></div>")
         Next
 
-        objReg = New System.Text.RegularExpressions.Regex(ChrW(&HFDEB) & "([\w|\.|\-]*)" & ChrW(&HFDEB), RegexOptions.IgnoreCase)
+        objReg = New System.Text.RegularExpressions.Regex(K_VIDEO_CHAR_SEP & "([\w|\.|\-]*)" & K_VIDEO_CHAR_SEP, RegexOptions.IgnoreCase)
         _coll = objReg.Matches(input)
 
         intColl = 0

@@ -248,7 +248,7 @@ Partial Public Class frmMain
 
         ' Audio and video replace the whole item text with the file name between marker
         ' characters; images are inserted at the caret instead.
-        txtPreview.Text = ChrW(65002) & objFileInfo.Name & ChrW(65002)
+        txtPreview.Text = K_MUSIC_CHAR_SEP & objFileInfo.Name & K_MUSIC_CHAR_SEP
     End Sub
 
 
@@ -261,7 +261,7 @@ Partial Public Class frmMain
         Dim objFileInfo As New FileInfo(OpenFileDialog1.FileName)
         File.Copy(OpenFileDialog1.FileName, K_ROOT_STORE_PATH & objFileInfo.Name, True)
 
-        txtPreview.Text = ChrW(65003) & objFileInfo.Name & ChrW(65003)
+        txtPreview.Text = K_VIDEO_CHAR_SEP & objFileInfo.Name & K_VIDEO_CHAR_SEP
 
     End Sub
 
@@ -399,7 +399,7 @@ Partial Public Class frmMain
 
         ' Marker characters 65001, 65002, 65003 and 65006 lie in the Unicode noncharacter range,
         ' so ordinary text never contains them.
-        txtPreview.Text = txtPreview.Text.Insert(txtPreview.SelectionStart, ChrW(65001) & objFileInfo.Name & ChrW(65001))
+        txtPreview.Text = txtPreview.Text.Insert(txtPreview.SelectionStart, K_IMAGE_CHAR_SEP & objFileInfo.Name & K_IMAGE_CHAR_SEP)
     End Sub
 #End Region
 
@@ -617,7 +617,7 @@ Partial Public Class frmMain
         Dim objFilePath As String
         Dim objFile As FileInfo
         lstGallery.Items.Clear()
-        Dim strGalleryText As String = ChrW(65006) & OpenFileDialog_Gallery.FileNames.Length & ChrW(65006)
+        Dim strGalleryText As String = K_GALLERY_CHAR_SEP & OpenFileDialog_Gallery.FileNames.Length & K_GALLERY_CHAR_SEP
         Dim j As Integer
         For j = 0 To OpenFileDialog_Gallery.FileNames.Length - 1
             objFilePath = OpenFileDialog_Gallery.FileNames(j)
@@ -642,8 +642,8 @@ Partial Public Class frmMain
         If OpenFileDialog_Gallery.FileNames.Length = 0 Then Exit Sub
         Dim strContent As String = txtPreview.Text
         ' Everything up to the last marker is dropped, leaving only the existing entries.
-        While (strContent.IndexOf(ChrW(65006)) > -1)
-            strContent = strContent.Substring(strContent.IndexOf(ChrW(65006)) + 1)
+        While (strContent.IndexOf(K_GALLERY_CHAR_SEP) > -1)
+            strContent = strContent.Substring(strContent.IndexOf(K_GALLERY_CHAR_SEP) + 1)
         End While
         Dim strGalleryText As String = ""
         Dim j As Integer
@@ -658,7 +658,7 @@ Partial Public Class frmMain
             strGalleryText &= getSelectedIndex(NodePart.FileName) & "_" & lstGallery.Items.Count + 1 & "*" & objFile.Name & "|"
             lstGallery.Items.Add(objFile.Name)
         Next
-        strContent = ChrW(65006) & lstGallery.Items.Count & ChrW(65006) & strContent & strGalleryText
+        strContent = K_GALLERY_CHAR_SEP & lstGallery.Items.Count & K_GALLERY_CHAR_SEP & strContent & strGalleryText
         txtPreview.Text = strContent
 
 
@@ -667,8 +667,8 @@ Partial Public Class frmMain
 
     Private Sub fillGalleryListBox()
         Dim strText As String = txtPreview.Text
-        While strText.IndexOf(ChrW(65006)) > -1
-            strText = strText.Substring(strText.IndexOf(ChrW(65006)) + 1)
+        While strText.IndexOf(K_GALLERY_CHAR_SEP) > -1
+            strText = strText.Substring(strText.IndexOf(K_GALLERY_CHAR_SEP) + 1)
         End While
 
         lstGallery.Items.Clear()

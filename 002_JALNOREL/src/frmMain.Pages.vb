@@ -331,7 +331,7 @@ Partial Public Class frmMain
         ' Content files hold U+FDED, then the three-letter direction, then the page text. For
         ' example, U+FDED + "rtl" + "Hello" is stored, and getSelectedNode strips the first 4
         ' characters when reading it back.
-        objFileAPI.SaveFileContent(K_ROOT_STORE_PATH & strIndex & file_ext, ChrW(&HFDED) & strDirection & txtPreview.Text, False, True)
+        objFileAPI.SaveFileContent(K_ROOT_STORE_PATH & strIndex & file_ext, K_DIREC_CHAR_SEP & strDirection & txtPreview.Text, False, True)
     End Sub
 
     Private Function getSelectedIndex(ByVal enmNodePart As NodePart) As String
@@ -406,9 +406,9 @@ Partial Public Class frmMain
         strIndex = getSelectedIndex(NodePart.FileName)
         txtPreview.Text = objFile.GetFileContent(K_ROOT_STORE_PATH & strIndex & file_ext, "", True).ToString
 
-        ' A U+FDED character anywhere in the content marks a gallery page and shows the gallery
+        ' A gallery marker anywhere in the content marks a gallery page and shows the gallery
         ' list and its add/delete buttons.
-        If txtPreview.Text.IndexOf(ChrW(&HFDEE)) > -1 Then
+        If txtPreview.Text.IndexOf(K_GALLERY_CHAR_SEP) > -1 Then
             lstGallery.Visible = True
             picItemAdd2.Visible = True
             picItemDelete2.Visible = True
@@ -421,11 +421,11 @@ Partial Public Class frmMain
         ' Only a leading U+FDED plus "ltr" or "rtl" is stripped. Without that marker the text
         ' loads as is, and strDirection keeps the previous page's value, which is what
         ' SaveSelectedNode will write.
-        If txtPreview.Text.StartsWith(ChrW(&HFDED) & "ltr") Then
+        If txtPreview.Text.StartsWith(K_DIREC_CHAR_SEP & "ltr") Then
             strDirection = "ltr"
             txtPreview.Text = txtPreview.Text.Substring(4)
             txtPreview.TextAlign = HorizontalAlignment.Left
-        ElseIf txtPreview.Text.StartsWith(ChrW(&HFDED) & "rtl") Then
+        ElseIf txtPreview.Text.StartsWith(K_DIREC_CHAR_SEP & "rtl") Then
             strDirection = "rtl"
             txtPreview.Text = txtPreview.Text.Substring(4)
             txtPreview.TextAlign = HorizontalAlignment.Right

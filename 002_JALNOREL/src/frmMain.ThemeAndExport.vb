@@ -69,11 +69,11 @@ Partial Public Class frmMain
         Next
 
         strNewText = txtPreview.Text
-        While strNewText.IndexOf(ChrW(&HFDEE)) > -1
-            strNewText = strNewText.Substring(strNewText.IndexOf(ChrW(&HFDEE)) + 1)
+        While strNewText.IndexOf(K_GALLERY_CHAR_SEP) > -1
+            strNewText = strNewText.Substring(strNewText.IndexOf(K_GALLERY_CHAR_SEP) + 1)
         End While
         ' The header is the item count wrapped in two &HFDEE marks.
-        strNewText = ChrW(&HFDEE) & lstGallery.Items.Count - 1 & ChrW(&HFDEE)
+        strNewText = K_GALLERY_CHAR_SEP & lstGallery.Items.Count - 1 & K_GALLERY_CHAR_SEP
 
         iCounter = 1
         Dim strName, strTitle As String
@@ -632,11 +632,11 @@ Partial Public Class frmMain
 
         ' These marker characters, such as the &HFDEE pair around the gallery count, are removed
         ' so they do not appear in the HTML.
-        content = content.Replace(ChrW(&HFDED), "")
-        content = content.Replace(ChrW(&HFDEE), "")
-        content = content.Replace(ChrW(&HFDE9), "")
-        content = content.Replace(ChrW(&HFDEA), "")
-        content = content.Replace(ChrW(&HFDEB), "")
+        content = content.Replace(K_DIREC_CHAR_SEP, "")
+        content = content.Replace(K_GALLERY_CHAR_SEP, "")
+        content = content.Replace(K_IMAGE_CHAR_SEP, "")
+        content = content.Replace(K_MUSIC_CHAR_SEP, "")
+        content = content.Replace(K_VIDEO_CHAR_SEP, "")
 
         ' The three-letter direction prefix is dropped only after the markers are gone, since a
         ' marker could otherwise come before it.
