@@ -2,49 +2,47 @@
 ''' Holds key=value settings from app.config under the root store path; every read reloads the file.
 ''' </summary>
 Public Class Config
-	Dim vec As Hashtable
-	Dim K_Path As String
+	Dim hashValues As Hashtable
+	Dim strPath As String
 	Public Sub New()
-		K_Path = frmMain.K_ROOT_STORE_PATH & "app.config"
-		vec = New Hashtable
+		strPath = frmMain.K_ROOT_STORE_PATH & "app.config"
+		hashValues = New Hashtable
 		loadConfigs()
 	End Sub
 	Private Sub loadConfigs()
-		vec = New Hashtable
-		If Not System.IO.File.Exists(K_Path) Then Return
-		Dim fflstrem As New IO.StreamReader(K_Path)
-		Dim strm As String
-		strm = fflstrem.ReadToEnd
-		fflstrem.Close()
+		hashValues = New Hashtable
+		If Not System.IO.File.Exists(strPath) Then Return
+		Dim objStreamReader As New IO.StreamReader(strPath)
+		Dim strContent As String
+		strContent = objStreamReader.ReadToEnd
+		objStreamReader.Close()
 		' The string separator converts to its first character, CR, so each later line keeps a
 		' leading LF that the next step strips.
-		For Each tmp As String In strm.Split(vbCrLf)
-			Dim tmp2 As String
-			tmp2 = tmp
-			tmp2 = tmp2.Replace(vbCr, "").Replace(vbLf, "").Replace(vbCrLf, "")
+		For Each strLine As String In strContent.Split(vbCrLf)
+			Dim strKeyValue As String = strLine.Replace(vbCr, "").Replace(vbLf, "").Replace(vbCrLf, "")
 
 			' Lines without '=' are skipped; for "a=b=c" the value stored is "b". A key repeated
 			' in the file makes Add throw.
-			Dim arr As String() = tmp2.Split("=")
+			Dim arr As String() = strKeyValue.Split("=")
 			If arr.Length > 1 Then
-				vec.Add(arr(0), arr(1))
+				hashValues.Add(arr(0), arr(1))
 			End If
 		Next
 	End Sub
 	Public Function getValue(ByVal key As String) As String
 		' Reloads on every call, so the file on disk decides the value.
 		loadConfigs()
-		If vec.Contains(key) Then
-			Return vec(key)
+		If hashValues.Contains(key) Then
+			Return hashValues(key)
 		Else
 			Return ""
 		End If
 	End Function
 	Public Sub setValue(ByVal key As String, ByVal value As String)
-		If vec.Contains(key) Then
-			vec(key) = value
+		If hashValues.Contains(key) Then
+			hashValues(key) = value
 		Else
-			vec.Add(key, value)
+			hashValues.Add(key, value)
 		End If
 		' Writes the whole table back, then rereads it from the file.
 		save()
@@ -52,17 +50,17 @@ Public Class Config
 	End Sub
 	Public Sub save()
 		Dim de As IDictionaryEnumerator
-		Dim KEYS As String = ""
-		de = vec.GetEnumerator
+		Dim strKeys As String = ""
+		de = hashValues.GetEnumerator
 		While de.MoveNext
 			Dim k As String = de.Key
 			Dim v As String = de.Value
-			KEYS &= k & "=" & v & vbCrLf
+			strKeys &= k & "=" & v & vbCrLf
 		End While
-		Dim hj As New IO.StreamWriter(K_Path)
-		hj.Write(KEYS)
-		hj.Flush()
-		hj.Close()
+		Dim objStreamWriter As New IO.StreamWriter(strPath)
+		objStreamWriter.Write(strKeys)
+		objStreamWriter.Flush()
+		objStreamWriter.Close()
 	End Sub
 
 End Class
