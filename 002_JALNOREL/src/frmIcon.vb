@@ -1,6 +1,6 @@
 Partial Public Class frmIcon
 
-    Private Sub frmThemes_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmIcon_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         showForm()
     End Sub
     Private Sub showForm()

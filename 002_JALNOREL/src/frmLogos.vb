@@ -1,6 +1,6 @@
 Partial Public Class frmLogos
 
-    Private Sub frmThemes_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmLogos_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Call showForm()
     End Sub
 
@@ -85,7 +85,7 @@ Partial Public Class frmLogos
 
     End Sub
 
-#Region "Handel Events"
+#Region "Handle Events"
     Private Sub picThemeEdit1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles picThemeEdit1.Click
         Call saveTheme(1)
     End Sub

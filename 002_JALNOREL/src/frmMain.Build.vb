@@ -184,10 +184,10 @@ Partial Public Class frmMain
             Dim strFileName As String = Environment.ExpandEnvironmentVariables("%SystemRoot%/System32/MSVCP71.DLL")
             If File.Exists(strFileName) = False Then
                 File.Copy(System.Windows.Forms.Application.StartupPath & "/MSVCP71.DLL", strFileName)
-                Dim objProccess As New Process
-                Dim objProccessInfo As New System.Diagnostics.ProcessStartInfo("regsvr32.exe", "MSVCP71.DLL")
-                objProccess.StartInfo = objProccessInfo
-                objProccess.Start()
+                Dim objProcess As New Process
+                Dim objProcessInfo As New System.Diagnostics.ProcessStartInfo("regsvr32.exe", "MSVCP71.DLL")
+                objProcess.StartInfo = objProcessInfo
+                objProcess.Start()
             End If
         Catch exp As Exception
         End Try
@@ -228,7 +228,7 @@ Partial Public Class frmMain
 
 
     Private Function ReadMSWord(ByVal filePath As String) As String
-        ' Carefull, Running the codes willprovide the Long Time Process in the Task Manager
+        ' Careful, running this code can leave a long-running process in the Task Manager
         Dim wrdApp As Object
         Try
             wrdApp = CreateObject("Word.Application")
@@ -356,8 +356,8 @@ Partial Public Class frmMain
         End If
         stHtml = "<table width='100%' border='0' >" + "<tr>" + "<td dir='" + strDirectionTd + "' align='" + strAlignTd + "'>" + stHtml + "</td>" + "</tr>" + "</table>"
         If Not Me.TreeView1.SelectedNode Is Nothing Then
-            Dim intSelected As String = Me.getSelectedIndex(NodePart.FileName)
-            Dim stFile As String = System.Windows.Forms.Application.StartupPath & "/temp/" & intSelected & ".html"
+            Dim strSelected As String = Me.getSelectedIndex(NodePart.FileName)
+            Dim stFile As String = System.Windows.Forms.Application.StartupPath & "/temp/" & strSelected & ".html"
 
             Dim sw1 As New System.IO.StreamWriter(stFile, False, System.Text.Encoding.UTF8)
             sw1.Write("<html><head><title>Preview</title><style>td,h,u,i,b{font-size:8.25 pt;font-family:tahoma;}</style></head><body bottomMargin='0' leftMargin='0' topMargin='0' rightMargin='0'>" & stHtml & "</body></html>")
@@ -409,12 +409,12 @@ Partial Public Class frmMain
         End If
     End Sub
 
-    Private Sub saveCharImage2(ByVal ch As Char, ByVal fnt As Font, ByVal g As Graphics, ByVal siez As Integer)
+    Private Sub saveCharImage2(ByVal ch As Char, ByVal fnt As Font, ByVal g As Graphics, ByVal intSize As Integer)
         Dim strPath As String = "C:\galnerex\fonts\"
         If Not Directory.Exists(strPath) Then
             Directory.CreateDirectory(strPath)
         End If
-        strPath = strPath & "fonts_" & siez & "_" & AscW(ch).ToString & ".png"
+        strPath = strPath & "fonts_" & intSize & "_" & AscW(ch).ToString & ".png"
 
         Dim objBrush As System.Drawing.Brush = New System.Drawing.SolidBrush(Me.btnMenuFontColor.BackColor)
         Dim objRec As RectangleF = MeasureCharacterRangesRegions(g, ch.ToString, fnt)
@@ -486,12 +486,12 @@ Partial Public Class frmMain
         objBitmap.Dispose()
     End Sub
 
-    ''convert sngle to integer
-    Private Function round(ByVal sin As Single) As Integer
-        If sin.ToString.IndexOf(".") > -1 Then
-            Return sin.ToString.Substring(0, sin.ToString.IndexOf("."))
+    ''convert single to integer
+    Private Function round(ByVal value As Single) As Integer
+        If value.ToString.IndexOf(".") > -1 Then
+            Return value.ToString.Substring(0, value.ToString.IndexOf("."))
         End If
-        Return Math.Round(sin)
+        Return Math.Round(value)
     End Function
 
     Private Function generateCharacters(ByVal strTextToGenerate As String) As Boolean

@@ -269,7 +269,7 @@ Partial Public Class frmMain
     ''' Word, PowerPoint, Excel and PDF imports all go through the same reader and replace the item
     ''' text with what it returns.
     ''' </summary>
-    Private Sub AddWord_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles picAddWord.Click
+    Private Sub picAddWord_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles picAddWord.Click
         OpenFileDialog1.Filter = "Word Document(doc)|*.doc"
         If OpenFileDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
         If OpenFileDialog1.FileName = "" Then Exit Sub
@@ -418,7 +418,7 @@ Partial Public Class frmMain
 #End Region
 
 #Region "Project File Control"
-    Private Sub OpenToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuOpenProject.Click
+    Private Sub mnuOpenProject_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuOpenProject.Click
         Dim strFilterSave As String = OpenFileDialog1.Filter
         OpenFileDialog1.Filter = "M-CMS Project|*.jalnorel"
         If OpenFileDialog1.ShowDialog() <> DialogResult.OK Then OpenFileDialog1.FileName = ""

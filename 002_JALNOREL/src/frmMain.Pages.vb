@@ -16,7 +16,7 @@ Partial Public Class frmMain
         Me.Hide()
     End Sub
 
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmMain_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         tabLogos.Controls.Add(New frmLogos())
         tabTheme.Controls.Add(New frmThemes())
         LabelChanger(Me)

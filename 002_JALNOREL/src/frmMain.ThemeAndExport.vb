@@ -224,7 +224,7 @@ Partial Public Class frmMain
 
     End Sub
 
-    Private Sub picIconEdit1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles picIconEdit.Click
+    Private Sub picIconEdit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles picIconEdit.Click
 
         If OpenFileDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
         Dim strPath As String = OpenFileDialog1.FileName

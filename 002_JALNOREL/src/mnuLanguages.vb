@@ -6,7 +6,7 @@ Partial Public Class mnuLanguages
 
     Private Sub mnuLanguages_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim objLang As New JALNOREL.Languages.clsLanguages
-        For Each row As DataRow In objLang.GetDataserLanguage().Tables(0).Rows
+        For Each row As DataRow In objLang.GetDataSetLanguage().Tables(0).Rows
             lstLanguages.Items.Add(row("name"))
         Next
     End Sub

@@ -35,7 +35,7 @@ Public Class clsLanguages
     End Function
 #End Region
 
-    Public Function GetDataserLanguage() As DataSet
+    Public Function GetDataSetLanguage() As DataSet
 
         Dim cfg As New clsXmlConfiguration(Windows.Forms.Application.StartupPath & "/Resources/Languages/Languages.xml", "Languages")
         Return cfg.GetDataSet()
