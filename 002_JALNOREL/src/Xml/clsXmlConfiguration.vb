@@ -119,10 +119,10 @@ Public Class clsXmlConfiguration
         strDoc &= ControlChars.Tab & ControlChars.Tab & ControlChars.Tab & String.Format("</{0}>", strParentName) & vbCrLf
         strDoc &= ControlChars.Tab & ControlChars.Tab & String.Format("</{0}>", strRootNodeName) & vbCrLf
         strDoc &= ControlChars.Tab & String.Format("</{0}>", AppName) & vbCrLf
-        Dim str As New StreamWriter(strPath, False, UTF8)
-        str.Write(strDoc)
-        str.Flush()
-        str.Close()
+        Dim objStreamWriter As New StreamWriter(strPath, False, UTF8)
+        objStreamWriter.Write(strDoc)
+        objStreamWriter.Flush()
+        objStreamWriter.Close()
     End Sub
     ''' <summary>
     ''' This always appends and never checks for an existing name, so SetValue is the way to keep

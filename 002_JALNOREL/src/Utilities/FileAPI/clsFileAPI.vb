@@ -19,17 +19,17 @@ Namespace Utilities.FileAPI
 		End Function
 		Public Sub SaveFileContent(ByVal path As String, ByVal strFileContent As String, Optional ByVal bolAppend As Boolean = False, Optional ByVal utf8 As Boolean = True)
 			Try
-				Dim hr As StreamWriter
+				Dim objStreamWriter As StreamWriter
 				If utf8 Then
 					' Encoding.UTF8 writes a byte order mark at the start of a new file.
-					hr = New StreamWriter(path, bolAppend, Text.Encoding.UTF8)
+					objStreamWriter = New StreamWriter(path, bolAppend, Text.Encoding.UTF8)
 
 				Else
-					hr = New StreamWriter(path, bolAppend)
+					objStreamWriter = New StreamWriter(path, bolAppend)
 				End If
-				hr.Write(strFileContent)
-				hr.Flush()
-				hr.Close()
+				objStreamWriter.Write(strFileContent)
+				objStreamWriter.Flush()
+				objStreamWriter.Close()
 			Catch ex As Exception
 				' Every write failure becomes this message; the original exception is not
 				' attached.
