@@ -66,11 +66,11 @@ Partial Public Class frmLogos
     Private Sub SaveTime(ByVal iLogoId As Integer)
         Dim config As New Config()
         ' A cleared box saves nothing, so the previous time stays in the configuration.
-        If CType(Me.grpGroupBoxLogo.Controls.Find("txtTimeLogo" & iLogoId, True)(0), TextBox).Text = "" Then Return
+        If Me.grpGroupBoxLogo.Controls.Find("txtTimeLogo" & iLogoId, True)(0).Text = "" Then Return
         Dim time As Integer
         ' Val keeps leading digits ("12s" gives 12), and the Integer conversion rounds halves to
         ' even ("2.5" gives 2).
-        time = Val(CType(Me.grpGroupBoxLogo.Controls.Find("txtTimeLogo" & iLogoId, True)(0), TextBox).Text)
+        time = Val(Me.grpGroupBoxLogo.Controls.Find("txtTimeLogo" & iLogoId, True)(0).Text)
         config.setValue("TimeLogo" & iLogoId.ToString, time)
 
         Dim chk As CheckBox = CType(Me.grpGroupBoxLogo.Controls.Find("chkActivateLogo" & iLogoId, True)(0), CheckBox)
@@ -141,11 +141,11 @@ Partial Public Class frmLogos
         If (CType(Me.grpGroupBoxLogo.Controls.Find("chkActivateLogo" & iLogoId, True)(0), CheckBox)).Checked Then
             ' Checking gives a logo with no time a default of 3 seconds, and unchecking writes 0;
             ' the Text change raises TextChanged, which saves the value.
-            If Val(CType(Me.grpGroupBoxLogo.Controls.Find("txtTimeLogo" & iLogoId, True)(0), TextBox).Text) <= 0 Then CType(Me.grpGroupBoxLogo.Controls.Find("txtTimeLogo" & iLogoId, True)(0), TextBox).Text = 3
-            CType(Me.grpGroupBoxLogo.Controls.Find("txtTimeLogo" & iLogoId, True)(0), TextBox).Enabled = True
+            If Val(Me.grpGroupBoxLogo.Controls.Find("txtTimeLogo" & iLogoId, True)(0).Text) <= 0 Then Me.grpGroupBoxLogo.Controls.Find("txtTimeLogo" & iLogoId, True)(0).Text = 3
+            Me.grpGroupBoxLogo.Controls.Find("txtTimeLogo" & iLogoId, True)(0).Enabled = True
         Else
-            CType(Me.grpGroupBoxLogo.Controls.Find("txtTimeLogo" & iLogoId, True)(0), TextBox).Text = 0
-            CType(Me.grpGroupBoxLogo.Controls.Find("txtTimeLogo" & iLogoId, True)(0), TextBox).Enabled = False
+            Me.grpGroupBoxLogo.Controls.Find("txtTimeLogo" & iLogoId, True)(0).Text = 0
+            Me.grpGroupBoxLogo.Controls.Find("txtTimeLogo" & iLogoId, True)(0).Enabled = False
         End If
     End Sub
 End Class

@@ -263,7 +263,7 @@ Partial Public Class frmMain
 
     Private Sub TreeView1_AfterSelect(ByVal sender As System.Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles TreeView1.AfterSelect
         Me.switchView(False)
-        Me.getSelectedNode()
+        Me.loadSelectedNode()
     End Sub
 
     Private Sub txtPreview_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtPreview.KeyPress
@@ -396,7 +396,6 @@ Partial Public Class frmMain
         Next
         If Me.lstAllFonts.Items.Count > 0 And Me.lstSelectedFonts.Items.Count = 0 Then
             Dim intIndex As Integer = 0
-            Dim strSelFont As String = Me.lstAllFonts.Items(intIndex)
             Dim intLoop As Integer
             For intLoop = 0 To Me.lstAllFonts.Items.Count - 1
                 If LCase(Me.lstAllFonts.Items(intLoop)) = "tahoma" Then

@@ -91,7 +91,7 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub picBackColor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Dim strRed, strBlue, strGreen, strHex As String
+        Dim strRed, strGreen, strBlue, strHex As String
         ColorDialog1.ShowDialog()
 
         txtPreview.BackColor = ColorDialog1.Color
@@ -99,10 +99,10 @@ Partial Public Class frmMain
         ' The stored value is RRGGBB in that order; PadLeft keeps two digits per channel, e.g.
         ' (255, 10, 0) becomes "FF0A00".
         strRed = ColorDialog1.Color.R.ToString("X").PadLeft(2, "0")
-        strBlue = ColorDialog1.Color.G.ToString("X").PadLeft(2, "0")
-        strGreen = ColorDialog1.Color.B.ToString("X").PadLeft(2, "0")
+        strGreen = ColorDialog1.Color.G.ToString("X").PadLeft(2, "0")
+        strBlue = ColorDialog1.Color.B.ToString("X").PadLeft(2, "0")
 
-        strHex = strRed & strBlue & strGreen
+        strHex = strRed & strGreen & strBlue
 
         objConfig.setValue("theme-backcolor", strHex)
     End Sub

@@ -329,7 +329,7 @@ Partial Public Class frmMain
         Dim objFileAPI As New FileAPI.clsFileAPI
         Dim strIndex As String = getSelectedIndex(NodePart.FileName)
         ' Content files hold U+FDED, then the three-letter direction, then the page text. For
-        ' example, U+FDED + "rtl" + "Hello" is stored, and getSelectedNode strips the first 4
+        ' example, U+FDED + "rtl" + "Hello" is stored, and loadSelectedNode strips the first 4
         ' characters when reading it back.
         objFileAPI.SaveFileContent(K_ROOT_STORE_PATH & strIndex & file_ext, K_DIREC_CHAR_SEP & strDirection & txtPreview.Text, False, True)
     End Sub
@@ -400,7 +400,7 @@ Partial Public Class frmMain
         Return Nothing
     End Function
 
-    Private Sub getSelectedNode()
+    Private Sub loadSelectedNode()
         Dim strIndex As String
         Dim objFile As New FileAPI.clsFileAPI
         strIndex = getSelectedIndex(NodePart.FileName)

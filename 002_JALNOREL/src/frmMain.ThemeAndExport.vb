@@ -570,7 +570,7 @@ Partial Public Class frmMain
         Dim html As String = ""
         Dim index_file As String = ""
 
-        Dim titleCol As String = ""
+        Dim strFirstPage As String = ""
 
         Dim oTree As New TreeAPI
         Dim arrStr As String() = oTree.ConvertTreeToString(TreeView1.Nodes).Split(vbCrLf)
@@ -579,10 +579,10 @@ Partial Public Class frmMain
             ' The trim removes the line feed left at the start of each piece by the split.
             t = t.Trim
 
-            ' The check repeats while titleCol is empty, so the first non-empty line becomes the
+            ' The check repeats while strFirstPage is empty, so the first non-empty line becomes the
             ' start page.
-            If (titleCol = "") Then
-                titleCol = t
+            If (strFirstPage = "") Then
+                strFirstPage = t
             End If
 
             ' target='main' must match the frame name given in index.htm.
@@ -596,7 +596,7 @@ Partial Public Class frmMain
         index_file = "index.htm"
         ' The menu goes in the left 20% column and the content in the right 80% column, in the
         ' frame named main.
-        save_html_file(index_file, "<FRAMESET cols='20%, 80%'><FRAME src='menu.htm'><FRAME src='" & convert_name_to_file_name(titleCol) & ".html' dir=rtl name=main></FRAMESET>", False)
+        save_html_file(index_file, "<FRAMESET cols='20%, 80%'><FRAME src='menu.htm'><FRAME src='" & convert_name_to_file_name(strFirstPage) & ".html' dir=rtl name=main></FRAMESET>", False)
 
         Dim startInfo As New ProcessStartInfo
         startInfo.UseShellExecute = True

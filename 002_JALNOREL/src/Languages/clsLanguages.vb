@@ -85,9 +85,7 @@ Public Class clsLanguages
     End Function
 
     Public Function GetResource(ByVal Key As String) As String
-        Dim strXMLPath As String = strResourceXMLPath
-        Dim strResource As String = GetValueResource(strXMLPath, Key)
-        Return strResource
+        Return GetValueResource(strResourceXMLPath, Key)
     End Function
 
     ''' <summary>
