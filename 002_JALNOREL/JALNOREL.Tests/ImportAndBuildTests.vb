@@ -110,6 +110,10 @@ Public Class ImportAndBuildTests
                 Assert.That(jar.Cast(Of ZipEntry).Count(Function(e) e.Name.EndsWith(".tdb")), [Is].EqualTo(3))
             End Using
             Assert.That(PageFiles(), [Is].EqualTo(pages))
+            ' The store's menu.dat reads back into the same tree, as Open reads it.
+            Dim objTreeAPI As New TreeAPI, tree As New TreeView With {.PathSeparator = frm.TreeView1.PathSeparator}
+            objTreeAPI.ConvertTextToTree(File.ReadAllText(frmMain.K_ROOT_STORE_PATH & "menu.dat"), tree.Nodes)
+            Assert.That(objTreeAPI.ConvertTreeToString(tree.Nodes), [Is].EqualTo(objTreeAPI.ConvertTreeToString(frm.TreeView1.Nodes)))
         End Using
     End Sub
 

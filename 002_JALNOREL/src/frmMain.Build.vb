@@ -167,6 +167,7 @@ Partial Public Class frmMain
             End Try
         Finally
             Me.rollbackRenameContentFiles()
+            Me.SaveTree()
         End Try
     End Sub
 
