@@ -115,6 +115,10 @@ Public Class MainWindowTests
         ClickOn(frm.picCopy)
         ClickOn(frm.picCut)
         Assert.That(frm.txtPreview.Text, [Is].EqualTo(strText))
+        ' Cut takes the selected text out of the page.
+        frm.txtPreview.SelectAll()
+        ClickOn(frm.picCut)
+        Assert.That(frm.txtPreview.Text, [Is].Empty)
     End Sub
 
     <Test>

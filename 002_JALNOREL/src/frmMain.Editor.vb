@@ -198,7 +198,6 @@ Partial Public Class frmMain
         Dim strContent As String = txtPreview.Text
         strContent = strContent.Substring(txtPreview.SelectionStart, txtPreview.SelectionLength)
         If strContent <> "" Then Clipboard.SetText(strContent)
-        txtPreview.SelectionStart = txtPreview.SelectionStart
         txtPreview.Text = txtPreview.Text.Remove(txtPreview.SelectionStart, txtPreview.SelectionLength)
     End Sub
 
