@@ -182,6 +182,14 @@ Public Class MainWindowTests
 
     <Test>
     Public Sub ThemeSettingsAndIconsAreSaved()
+        ' Open rebuilds the Theme tab; the menu, background and icon settings stay on the window.
+        frm.txtApplicationName.Text = "Theme"
+        frm.folderSaver.SelectedPath = strDir
+        Answering(Sub() ClickOn(frm.mnuSaveAsProject), DialogResult.OK, DialogResult.OK)
+        Answering(Sub() ClickOn(frm.mnuOpenProject), strDir & "/Theme/project.jalnorel")
+        For Each grp As GroupBox In {frm.GroupBox9, frm.GroupBox6, frm.change_icons}
+            Assert.That(frm.tabMain.TabPages.Cast(Of TabPage), Has.Member(grp.Parent), grp.Name)
+        Next
         frm.ColorDialog1.Color = Color.FromArgb(255, 8, 0)
         For Each btn As Button In {frm.btnBackColor, frm.btnForeColor, frm.btnMenuFontColor}
             Answering(Sub() ClickOn(btn), DialogResult.OK)

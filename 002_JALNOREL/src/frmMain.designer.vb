@@ -310,9 +310,6 @@ Partial Class frmMain
         Me.tabLogos.AutoScroll = True
         Me.tabLogos.Name = "tabLogos"
         Me.tabLogos.Text = "Logos"
-        Me.tabTheme.Controls.Add(Me.GroupBox9)
-        Me.tabTheme.Controls.Add(Me.GroupBox6)
-        Me.tabTheme.Controls.Add(Me.change_icons)
         Me.tabTheme.Name = "tabTheme"
         Me.tabTheme.Text = "Theme"
         Me.tabSetting.Controls.Add(Me.GroupBox3)
@@ -320,6 +317,9 @@ Partial Class frmMain
         Me.tabSetting.Controls.Add(Me.GroupBox8)
         Me.tabSetting.Controls.Add(Me.GroupBox5)
         Me.tabSetting.Controls.Add(Me.GroupBox10)
+        Me.tabSetting.Controls.Add(Me.GroupBox9)
+        Me.tabSetting.Controls.Add(Me.GroupBox6)
+        Me.tabSetting.Controls.Add(Me.change_icons)
         Me.tabSetting.Name = "tabSetting"
         Me.tabSetting.Text = "Settings"
         Me.tabBuild.Controls.Add(Me.GroupBox4)
@@ -597,7 +597,7 @@ Partial Class frmMain
         Me.GroupBox9.Controls.Add(Me.Label7)
         Me.GroupBox9.Controls.Add(Me.btnForeColor)
         Me.GroupBox9.Controls.Add(Me.lstFontSize)
-        Me.GroupBox9.Location = New Point(300, 6)
+        Me.GroupBox9.Location = New Point(480, 148)
         Me.GroupBox9.Name = "GroupBox9"
         Me.GroupBox9.Size = New Size(260, 110)
         Me.GroupBox9.Text = "Menu"
@@ -623,7 +623,7 @@ Partial Class frmMain
         Me.lstFontSize.DropDownStyle = ComboBoxStyle.DropDownList
         Me.lstFontSize.Items.AddRange(New Object() {"10", "11", "12", "13", "14", "15", "16", "17", "18", "19", "20"})
         Me.GroupBox6.Controls.Add(Me.btnBackColor)
-        Me.GroupBox6.Location = New Point(300, 122)
+        Me.GroupBox6.Location = New Point(480, 264)
         Me.GroupBox6.Name = "GroupBox6"
         Me.GroupBox6.Size = New Size(260, 50)
         Me.GroupBox6.Text = "Background"
@@ -645,7 +645,7 @@ Partial Class frmMain
         Me.change_icons.Controls.Add(Me.picPlayPicture)
         Me.change_icons.Controls.Add(Me.picPausePicture)
         Me.change_icons.Controls.Add(Me.picClosePicture)
-        Me.change_icons.Location = New Point(300, 178)
+        Me.change_icons.Location = New Point(480, 320)
         Me.change_icons.Name = "change_icons"
         Me.change_icons.Size = New Size(260, 80)
         Me.change_icons.Text = "Icons"
