@@ -38,7 +38,17 @@ Public Module TestHelpers
         AddHandler timer.Tick, Sub()
                                    For Each f As Form In Application.OpenForms.Cast(Of Form)().ToArray()
                                        If f.Modal AndAlso f.Visible AndAlso Not TypeOf f Is JALNOREL.frmMain Then
-                                           AnswerModal(f, If(queue.Count > 0, queue.Dequeue(), DialogResult.Cancel))
+                                           ' Mono's file dialog makes thumbnails on a thread that calls into this one
+                                           ' holding a lock, which closing the dialog waits for: answer only while
+                                           ' holding that lock here, else at a later tick.
+                                           Dim gate As Object = ThumbnailLockOf(f)
+                                           If gate Is Nothing OrElse Threading.Monitor.TryEnter(gate) Then
+                                               Try
+                                                   AnswerModal(f, If(queue.Count > 0, queue.Dequeue(), DialogResult.Cancel))
+                                               Finally
+                                                   If gate IsNot Nothing Then Threading.Monitor.Exit(gate)
+                                               End Try
+                                           End If
                                            Exit For
                                        End If
                                    Next
@@ -68,6 +78,16 @@ Public Module TestHelpers
         Dim ok As Button = f.AcceptButton
         ok.PerformClick()
     End Sub
+
+    Private Function ThumbnailLockOf(ByVal f As Form) As Object
+        For Each c As Control In f.Controls
+            If c.GetType().Name = "MWFFileView" Then
+                Dim creator As Object = c.GetType().GetField("thumbCreator", AnyMember).GetValue(c)
+                If creator IsNot Nothing Then Return creator.GetType().GetField("lockobject", AnyMember).GetValue(creator)
+            End If
+        Next
+        Return Nothing
+    End Function
 
     Private Function FindFileNameBox(ByVal parent As Control) As ComboBox
         For Each c As Control In parent.Controls
