@@ -41,10 +41,18 @@ Public Module TestHelpers
                                            ' Mono's file dialog makes thumbnails on a thread that calls into this one
                                            ' holding a lock, which closing the dialog waits for: answer only while
                                            ' holding that lock here, else at a later tick.
-                                           Dim gate As Object = ThumbnailLockOf(f)
+                                           Dim view As Control = f.Controls.Cast(Of Control)().FirstOrDefault(Function(c) c.GetType().Name = "MWFFileView")
+                                           Dim gate As Object = If(view Is Nothing, Nothing, ThumbnailLockOf(view))
                                            If gate Is Nothing OrElse Threading.Monitor.TryEnter(gate) Then
                                                Try
-                                                   AnswerModal(f, If(queue.Count > 0, queue.Dequeue(), DialogResult.Cancel))
+                                                   Dim strFolder As String = If(view Is Nothing, Nothing, CallMember(view, "get_CurrentRealFolder"))
+                                                   If strFolder IsNot Nothing AndAlso Not Directory.Exists(strFolder) AndAlso queue.Count > 0 AndAlso TypeOf queue.Peek() Is String Then
+                                                       ' It refuses OK in a folder that is gone (a last folder since deleted
+                                                       ' shows as a Desktop that may not be there): go to the file's folder first.
+                                                       AnswerModal(f, Path.GetDirectoryName(CStr(queue.Peek())))
+                                                   Else
+                                                       AnswerModal(f, If(queue.Count > 0, queue.Dequeue(), DialogResult.Cancel))
+                                                   End If
                                                Finally
                                                    If gate IsNot Nothing Then Threading.Monitor.Exit(gate)
                                                End Try
@@ -72,21 +80,16 @@ Public Module TestHelpers
             f.DialogResult = CType(answer, DialogResult)
             Return
         End If
-        ' A file dialog: the path is typed into its file name box, then OK is pressed.
+        ' A file dialog: the path is typed into its file name box, then OK is pressed (a folder's path goes there).
         Dim box As ComboBox = FindFileNameBox(f)
         box.Text = CStr(answer)
         Dim ok As Button = f.AcceptButton
         ok.PerformClick()
     End Sub
 
-    Private Function ThumbnailLockOf(ByVal f As Form) As Object
-        For Each c As Control In f.Controls
-            If c.GetType().Name = "MWFFileView" Then
-                Dim creator As Object = c.GetType().GetField("thumbCreator", AnyMember).GetValue(c)
-                If creator IsNot Nothing Then Return creator.GetType().GetField("lockobject", AnyMember).GetValue(creator)
-            End If
-        Next
-        Return Nothing
+    Private Function ThumbnailLockOf(ByVal view As Control) As Object
+        Dim creator As Object = view.GetType().GetField("thumbCreator", AnyMember).GetValue(view)
+        Return If(creator Is Nothing, Nothing, creator.GetType().GetField("lockobject", AnyMember).GetValue(creator))
     End Function
 
     Private Function FindFileNameBox(ByVal parent As Control) As ComboBox
