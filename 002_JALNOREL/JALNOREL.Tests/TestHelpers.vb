@@ -38,25 +38,7 @@ Public Module TestHelpers
         AddHandler timer.Tick, Sub()
                                    For Each f As Form In Application.OpenForms.Cast(Of Form)().ToArray()
                                        If f.Modal AndAlso f.Visible AndAlso Not TypeOf f Is JALNOREL.frmMain Then
-                                           ' Mono's file dialog makes thumbnails on a thread that calls into this one
-                                           ' holding a lock, which closing the dialog waits for: answer only while
-                                           ' holding that lock here, else at a later tick.
-                                           Dim view As Control = f.Controls.Cast(Of Control)().FirstOrDefault(Function(c) c.GetType().Name = "MWFFileView")
-                                           Dim gate As Object = If(view Is Nothing, Nothing, ThumbnailLockOf(view))
-                                           If gate Is Nothing OrElse Threading.Monitor.TryEnter(gate) Then
-                                               Try
-                                                   Dim strFolder As String = If(view Is Nothing, Nothing, CallMember(view, "get_CurrentRealFolder"))
-                                                   If strFolder IsNot Nothing AndAlso Not Directory.Exists(strFolder) AndAlso queue.Count > 0 AndAlso TypeOf queue.Peek() Is String Then
-                                                       ' It refuses OK in a folder that is gone (a last folder since deleted
-                                                       ' shows as a Desktop that may not be there): go to the file's folder first.
-                                                       AnswerModal(f, Path.GetDirectoryName(CStr(queue.Peek())))
-                                                   Else
-                                                       AnswerModal(f, If(queue.Count > 0, queue.Dequeue(), DialogResult.Cancel))
-                                                   End If
-                                               Finally
-                                                   If gate IsNot Nothing Then Threading.Monitor.Exit(gate)
-                                               End Try
-                                           End If
+                                           AnswerNext(f, queue)
                                            Exit For
                                        End If
                                    Next
@@ -74,6 +56,27 @@ Public Module TestHelpers
     Public Function ContentOf(ByVal strFile As String) As String
         Return If(File.Exists(strFile), Convert.ToBase64String(File.ReadAllBytes(strFile)), "")
     End Function
+
+    ''' <summary>Gives the modal window the next answer, or a file dialog first the folder of its answer.</summary>
+    Private Sub AnswerNext(ByVal f As Form, ByVal queue As Queue(Of Object))
+        ' Mono's file dialog makes thumbnails on a thread that calls into this one holding a lock,
+        ' which closing the dialog waits for: answer only while holding that lock here, else at a later tick.
+        Dim view As Control = f.Controls.Cast(Of Control)().FirstOrDefault(Function(c) c.GetType().Name = "MWFFileView")
+        Dim gate As Object = If(view Is Nothing, Nothing, ThumbnailLockOf(view))
+        If gate IsNot Nothing AndAlso Not Threading.Monitor.TryEnter(gate) Then Return
+        Try
+            Dim strFolder As String = If(view Is Nothing, Nothing, CallMember(view, "get_CurrentRealFolder"))
+            If strFolder IsNot Nothing AndAlso Not Directory.Exists(strFolder) AndAlso queue.Count > 0 AndAlso TypeOf queue.Peek() Is String Then
+                ' It refuses OK in a folder that is gone (a last folder since deleted shows as a
+                ' Desktop that may not be there): go to the file's folder first.
+                AnswerModal(f, Path.GetDirectoryName(CStr(queue.Peek())))
+            Else
+                AnswerModal(f, If(queue.Count > 0, queue.Dequeue(), DialogResult.Cancel))
+            End If
+        Finally
+            If gate IsNot Nothing Then Threading.Monitor.Exit(gate)
+        End Try
+    End Sub
 
     Private Sub AnswerModal(ByVal f As Form, ByVal answer As Object)
         If TypeOf answer Is DialogResult Then
